@@ -1,0 +1,125 @@
+Option Explicit On
+Option Strict On
+
+''' <summary>
+''' State while a user is signed in and the data store can be reached.
+''' </summary>
+Public Class StateApplicationDataReady
+    Inherits StateApplication
+
+#Region " Class variables "
+    Private Logger As log4net.ILog
+#End Region
+
+#Region " Constructor "
+
+    Public Sub New(applicationState As StateApplication)
+        ' Must run first, because Logger is set in the other constructor and used next.
+        MyClass.New(applicationState.StateContext)
+        Logger.Debug($"X---X New - Start")
+
+        Me.RegionSelectionList = applicationState.RegionSelectionList
+
+        Logger.Debug($"X---X New - End")
+    End Sub
+
+    Public Sub New(context As IInFoDatApplicationContext)
+        MyBase.New(context)
+        Logger = log4net.LogManager.GetLogger(System.Reflection.MethodInfo.GetCurrentMethod.DeclaringType)
+        Logger.Debug($"X---X New - Start")
+
+        Logger.Debug($"X---X New - End")
+    End Sub
+
+#End Region
+
+    Public Overrides Sub CheckForStateChange()
+        Logger.Debug($"X---X CheckForStateChange - Start")
+
+        With StateContext
+            ' Sign-out is checked before connectivity, so a signed-out user goes to
+            ' authenticating even when the store is reachable. Otherwise this state is kept.
+            If Not UserIsAuthenticated Then
+                .CurrentApplicationState = New StateApplicationAuthenticating(Me)
+            ElseIf Not .CanConnectToDataStore Then
+                .CurrentApplicationState = New StateApplicationNoData(Me)
+            End If
+        End With
+
+        Logger.Debug($"State check result - {StateContext.CurrentApplicationState.ToString()}")
+
+        Logger.Debug($"X---X CheckForStateChange - End")
+    End Sub
+
+    Public Overrides Sub AssignSelectedRegion(newSelectedRegion As IRegionListItem)
+        Logger.Debug($"X---X ShowSelectRegionForm - Start")
+
+        MyBase.AssignSelectedRegion(newSelectedRegion)
+        If Not SelectedRegion Is Nothing Then
+            Logger.Info($"Selected Region - {SelectedRegion.Name}")
+        End If
+
+        Logger.Debug($"X---X ShowSelectRegionForm - End")
+    End Sub
+
+    Public Overrides Sub AssignSelectedReportPeriod(fiscalYear As Integer, fiscalQuarter As Integer)
+        Logger.Debug($"X---X ShowSelectReportPeriodForm - Start")
+
+        MyBase.AssignSelectedReportPeriod(fiscalYear, fiscalQuarter)
+
+        Logger.Info($"Selected Period - {SelectedFiscalYear}")
+
+        Logger.Debug($"X---X ShowSelectReportPeriodForm - End")
+    End Sub
+
+    Public Overrides Sub ShowOptionsForm()
+        Logger.Debug($"X---X ShowOptionsForm - Start")
+
+        Logger.Info($"Accessing application options")
+        MyBase.ShowOptionsForm()
+
+        Logger.Debug($"X---X ShowOptionsForm - End")
+    End Sub
+
+    Public Overrides Sub LogOn()
+        Logger.Debug($"X---X LogOn - Start")
+
+        MyBase.LogOn()
+
+        Logger.Debug($"X---X LogOn - End")
+    End Sub
+
+    Public Overrides Sub LogOff()
+        Logger.Debug($"X---X LogOff - Start")
+
+        MyBase.LogOff()
+
+        Logger.Debug($"X---X LogOff - End")
+    End Sub
+
+    Public Overrides Sub UpdateApplicationStateUI()
+        Logger.Debug($"X---X UpdateApplicationStateUI - Start")
+
+        ' The base resets the status fields first; the values below replace those defaults.
+        MyBase.UpdateApplicationStateUI()
+
+        Dim mainForm As IMainForm = StateForm
+
+        mainForm.MainStatusDataSourceName = StateContext.DataSourceName
+        mainForm.MainStatusDataSourceToolTip = StateContext.DataSource
+
+        ' Without a selected region, the label stays blank from the base reset.
+        If Not SelectedRegion Is Nothing Then
+            mainForm.SelectedRegionStatusBarLabelText = $"Region: {SelectedRegion.Name}"
+        End If
+
+        ' Shown only when both values are above zero. For quarter 3 the label ends with
+        ' "Quarter: 3", with two spaces before "Quarter".
+        If SelectedFiscalYear > 0 AndAlso SelectedFiscalQuarter > 0 Then
+            mainForm.SelectedPeriodStatusBarLabelText = $"Fiscal Year: {SelectedFiscalYear}  Quarter: {SelectedFiscalQuarter}"
+        End If
+
+        Logger.Debug($"X---X UpdateApplicationStateUI - End")
+    End Sub
+
+End Class
