@@ -12,7 +12,7 @@ Public Class DalInformation
     Public ReadOnly Property ConnectionStringPropertyPresets As System.Collections.Generic.Dictionary(Of String, String) _
         Implements Bofrp.Core.Data.IDalInformation.ConnectionStringPropertyPresets
         Get
-            Return New System.Collections.Generic.Dictionary(Of String, String)
+            Return DalConnectionStringPropertyPresets
         End Get
     End Property
 

@@ -6,7 +6,7 @@ Imports Bofrp.Core.Data
 ''' </summary>
 Public Class RegionListFactoryAdapter
 
-  Implements IDomainObjectFactoryAdapter
+  Implements IRegionListFactoryAdapter
 
 
 #Region "Public Methods"
@@ -19,12 +19,12 @@ Public Class RegionListFactoryAdapter
   ''' RegionList object.</param>
   ''' <returns>A RegionList object.</returns>
   Public Function FetchAllRegionList(ByVal childData As System.Data.IDataReader) As IRegionList _
-        Implements IDomainObjectFactoryAdapter.FetchAllRegionList
+        Implements IRegionListFactoryAdapter.FetchAllRegionList
     Return RegionList.GetAllRegionsList(childData)
   End Function
 
   Public Function FetchAllRegionList(ByVal dalFactory As IDalFactory) As IRegionList _
-    Implements IDomainObjectFactoryAdapter.FetchAllRegionList
+    Implements IRegionListFactoryAdapter.FetchAllRegionList
     Return RegionList.GetAllRegionsList(dalFactory)
   End Function
 

@@ -6,7 +6,7 @@ Imports Bofrp.Core.Data
 ''' </summary>
 Public Class ReservationListFactoryAdapter
 
-  Implements IDomainObjectFactoryAdapter
+  Implements IReservationListFactoryAdapter
 
 
 #Region "Public Methods"
@@ -20,13 +20,13 @@ Public Class ReservationListFactoryAdapter
   ''' ReservationList object.</param>
   ''' <returns>A ReservationList object.</returns>
   Public Function FetchReservationList(ByVal childData As System.Data.IDataReader) _
-          As IReservationList Implements IDomainObjectFactoryAdapter.FetchReservationList
+          As IReservationList Implements IReservationListFactoryAdapter.FetchReservationList
     ' No region code is passed on this path; only childData is handed over.
     Return ReservationList.GetReservationListForRegionCode(childData)
   End Function
 
   Public Function FetchReservationList(ByVal dalFactory As IDalFactory, _
-          ByVal regionCode As String) As IReservationList Implements IDomainObjectFactoryAdapter.FetchReservationList
+          ByVal regionCode As String) As IReservationList Implements IReservationListFactoryAdapter.FetchReservationList
     Return ReservationList.GetReservationListForRegionCode( _
             dalFactory, regionCode)
   End Function
