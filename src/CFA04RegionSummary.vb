@@ -152,7 +152,7 @@ Public Class CFA04RegionSummary
         selectSQL.AppendLine("FMIPCatalogOfForestAcresReport.ReservationName                  		AS ForestName, ")
         selectSQL.AppendLine("FMIPCatalogOfForestAcresReport.ProgramCategory             		AS ProgramCategory, ")
         selectSQL.AppendLine("FMIPCatalogOfForestAcresReport.ProgramType                 		AS ProgramType, ")
-        selectSQL.AppendLine("Agencies.AgencyCode                      		AS AgencyCode, ")
+        selectSQL.AppendLine("FMIPCatalogOfForestAcresReport.AgencyCode                      		AS AgencyCode, ")
         selectSQL.AppendLine("FMIPCatalogOfForestAcresReport.ReservationAcres       AS ReservationAcres, ")
         selectSQL.AppendLine("FMIPCatalogOfForestAcresReport.ForestAcres            AS ForestAcres, ")
         selectSQL.AppendLine("FMIPCatalogOfForestAcresReport.TimberedAcres          AS TimberedAcres, ")

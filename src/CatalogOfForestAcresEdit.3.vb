@@ -157,6 +157,7 @@ Partial Public Class CatalogOfForestAcresEdit
                         ' Marks the panel as changed so that UpdateCFAData runs the save even if
                         ' the user edits nothing.
                         CFADataChanged = True
+                        CFARecordIsNew = True
                         LabelPlanningYearText.Text = CurrentPlanYear.ToString
                         ClearCFAChart()
                         MaskedTextBoxReservationAcres.Focus()
@@ -177,7 +178,7 @@ Partial Public Class CatalogOfForestAcresEdit
         ' expected.
         dr.Read()
         With dr
-            If Not IsDBNull(.GetInt16(.GetOrdinal("FiscalYear"))) Then
+            If Not .IsDBNull(.GetOrdinal("FiscalYear")) Then
                 LabelPlanningYearText.Text = .GetInt16(.GetOrdinal("FiscalYear")).ToString
             Else
                 LabelPlanningYearText.Text = String.Empty
@@ -288,6 +289,8 @@ Partial Public Class CatalogOfForestAcresEdit
     ''' <summary>
     ''' Saves the boxes for the current plan year, but only when the panel holds changes.
     ''' </summary>
+    Private CFARecordIsNew As Boolean
+
     Public Sub UpdateCFAData()
         Logger.Debug("X---X UpdateCFAData - Start")
 
@@ -382,6 +385,16 @@ Partial Public Class CatalogOfForestAcresEdit
         ' Nothing is written when no edit was made. The flag and the OK button are reset either
         ' way.
         If CFADataChanged Then
+            ' A new record gets its row first; the UPDATE below then fills it.
+            If CFARecordIsNew Then
+                Using ins As OleDbCommand = DataConnectionManager.Connection.CreateCommand()
+                    ins.CommandText = "INSERT INTO FMIP_CatalogForestAcres (ReservationID, ReservationCode, FiscalYear) SELECT ReservationID, ReservationCode, ? FROM Reservations WHERE ReservationCode=?"
+                    ins.Parameters.AddWithValue("FiscalYear", CurrentPlanYear)
+                    ins.Parameters.AddWithValue("ReservationCode", ReservationCode)
+                    ins.ExecuteNonQuery()
+                End Using
+                CFARecordIsNew = False
+            End If
             Using cm As OleDbCommand = DataConnectionManager.Connection.CreateCommand()
                 ' Set the query string
                 cm.CommandText = StrSQL

@@ -51,7 +51,7 @@ Public Class FD05NationalInventory
 		Dim report = Me
 
 		' Create data source and datasets for each command
-		Dim fdDataSource As New DataSource(DataProviderEnum.Sql, ConnectionString)
+		Dim fdDataSource As New DataSource(DataProviderEnum.OleDb, ConnectionString)
 		Dim fdDataSet As DataSet
 		Dim fdSQL = BuildDataSetQuery()
 

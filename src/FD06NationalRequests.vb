@@ -101,7 +101,7 @@ Public Class FD06NationalRequests
 
         ' A DataSource object is added to the RenderDocument.
         ' The DataSource object holds a reference to a data provider and a connection string to access the database.
-        FDPrimaryDataSourceIndex = Me.DataSchema.DataSources.Add(New DataSource(DataProviderEnum.SqlDataProvider, ConnectionString))
+        FDPrimaryDataSourceIndex = Me.DataSchema.DataSources.Add(New DataSource(DataProviderEnum.OleDb, ConnectionString))
 
         ' Once the data source is initialized and created, a data set can be created and added to the RenderDocument. 
         ' The data set is essentially a SQL statement and needs to reference a particular data source.

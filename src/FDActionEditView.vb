@@ -531,6 +531,7 @@ Public Class FDActionEditView
         With distributionitem
             ' The item receives the connection string here, before any later Save.
             .CurrentDBConnection = CurrentDBConnection
+            If Not String.IsNullOrEmpty(.FundingSource) Then FundingSourceComboBox.SelectedValue = .FundingSource
             ForestComboBox.Text = .ForestName
             LabelForestNameValue.Text = .ForestName
             Value1TextBox.Text = .FundingAllocation.ToString
@@ -576,6 +577,7 @@ Public Class FDActionEditView
         LoadFundingSourceComboBox()
         With distributionitem
             .CurrentDBConnection = CurrentDBConnection
+            If Not String.IsNullOrEmpty(.FundingSource) Then FundingSourceComboBox.SelectedValue = .FundingSource
             ForestComboBox.Text = .ForestName
             LabelForestNameValue.Text = .ForestName
             Value1TextBox.Text = .TotalFundsRequested.ToString
@@ -642,17 +644,17 @@ Public Class FDActionEditView
         ' The funding combo is disabled when its list is empty, and SelectedValue is then Nothing.
         ' A selection is required before this line runs.
         FDTSitem.FundingSource = FundingSourceComboBox.SelectedValue.ToString()
-        FDTSitem.FundingAllocation = Value1TextBox.Text
-        FDTSitem.PlantingAcres = Value2TextBox.Text
-        FDTSitem.PlantingCosts = Value3TextBox.Text
-        FDTSitem.PrecommercialThinAcres = Value4TextBox.Text
-        FDTSitem.PrecommercialThinCosts = Value5TextBox.Text
+        FDTSitem.FundingAllocation = Val(Value1TextBox.Text)
+        FDTSitem.PlantingAcres = Val(Value2TextBox.Text)
+        FDTSitem.PlantingCosts = Val(Value3TextBox.Text)
+        FDTSitem.PrecommercialThinAcres = Val(Value4TextBox.Text)
+        FDTSitem.PrecommercialThinCosts = Val(Value5TextBox.Text)
         FDTSitem.OtherProjectDescription = Value6TextBox.Text
-        FDTSitem.OtherProjectAcres = Value7TextBox.Text
+        FDTSitem.OtherProjectAcres = Val(Value7TextBox.Text)
         FDTSitem.OtherProjectMetric = Value8TextBox.Text
-        FDTSitem.OtherProjectCosts = Value9TextBox.Text
-        FDTSitem.AdminCosts = Value10TextBox.Text
-        FDTSitem.CarryoverFunds = Value11TextBox.Text
+        FDTSitem.OtherProjectCosts = Val(Value9TextBox.Text)
+        FDTSitem.AdminCosts = Val(Value10TextBox.Text)
+        FDTSitem.CarryoverFunds = Val(Value11TextBox.Text)
         FDTSitem.Comments = CommentsTextBox.Text
         Logger.Debug("X---X CollectFDAccomplishmentData - End")
     End Sub
@@ -663,16 +665,16 @@ Public Class FDActionEditView
         FDTSitem.FiscalYear = CurrentPlanYear
         ' InventoryItems do not have funding source type
 
-        FDTSitem.BeginningReforestAcres = Value1TextBox.Text
-        FDTSitem.BeginningCFSIAcres = Value2TextBox.Text
-        FDTSitem.AccomplishedReforestAcres = Value3TextBox.Text
-        FDTSitem.AccomplishedCFSIAcres = Value4TextBox.Text
-        FDTSitem.AdminReductionReforestAcres = Value5TextBox.Text
-        FDTSitem.AdminReductionCFSIAcres = Value6TextBox.Text
-        FDTSitem.AccruedReforestAcres = Value7TextBox.Text
-        FDTSitem.AccruedCFSIAcres = Value8TextBox.Text
-        FDTSitem.EndingReforestAcres = Value9TextBox.Text
-        FDTSitem.EndingCFSIAcres = Value10TextBox.Text
+        FDTSitem.BeginningReforestAcres = Val(Value1TextBox.Text)
+        FDTSitem.BeginningCFSIAcres = Val(Value2TextBox.Text)
+        FDTSitem.AccomplishedReforestAcres = Val(Value3TextBox.Text)
+        FDTSitem.AccomplishedCFSIAcres = Val(Value4TextBox.Text)
+        FDTSitem.AdminReductionReforestAcres = Val(Value5TextBox.Text)
+        FDTSitem.AdminReductionCFSIAcres = Val(Value6TextBox.Text)
+        FDTSitem.AccruedReforestAcres = Val(Value7TextBox.Text)
+        FDTSitem.AccruedCFSIAcres = Val(Value8TextBox.Text)
+        FDTSitem.EndingReforestAcres = Val(Value9TextBox.Text)
+        FDTSitem.EndingCFSIAcres = Val(Value10TextBox.Text)
         FDTSitem.Comments = CommentsTextBox.Text
         Logger.Debug("X---X CollectFDInventoryData - End")
     End Sub
@@ -683,15 +685,15 @@ Public Class FDActionEditView
         FDTSitem.FiscalYear = CurrentPlanYear
         FDTSitem.FundingSource = FundingSourceComboBox.SelectedValue.ToString()
 
-        FDTSitem.TotalFundsRequested = Value1TextBox.Text
-        FDTSitem.PlantingFundsRequested = Value2TextBox.Text
-        FDTSitem.PrecommercialThinFundsRequested = Value3TextBox.Text
-        FDTSitem.OtherProjectsFundsRequested = Value4TextBox.Text
-        FDTSitem.AdminCostsRequested = Value5TextBox.Text
-        FDTSitem.EstPlantingAcres = Value6TextBox.Text
-        FDTSitem.EstPrecommercialThinAcres = Value7TextBox.Text
+        FDTSitem.TotalFundsRequested = Val(Value1TextBox.Text)
+        FDTSitem.PlantingFundsRequested = Val(Value2TextBox.Text)
+        FDTSitem.PrecommercialThinFundsRequested = Val(Value3TextBox.Text)
+        FDTSitem.OtherProjectsFundsRequested = Val(Value4TextBox.Text)
+        FDTSitem.AdminCostsRequested = Val(Value5TextBox.Text)
+        FDTSitem.EstPlantingAcres = Val(Value6TextBox.Text)
+        FDTSitem.EstPrecommercialThinAcres = Val(Value7TextBox.Text)
         FDTSitem.OtherProjectsType = Value8TextBox.Text
-        FDTSitem.OtherProjectsEstAcres = Value9TextBox.Text
+        FDTSitem.OtherProjectsEstAcres = Val(Value9TextBox.Text)
         FDTSitem.Comments = CommentsTextBox.Text
         Logger.Debug("X---X CollectFDPlannedProjectsData - End")
     End Sub
@@ -703,16 +705,16 @@ Public Class FDActionEditView
         FDTSitem.FiscalYear = CurrentPlanYear
         ' TSItems do not have funding source type
 
-        FDTSitem.GrossTimberVolumeHarvested_MBM = Value1TextBox.Text
-        FDTSitem.TimberValueHarvested = Value2TextBox.Text
-        FDTSitem.TimberAcresHarvested = Value3TextBox.Text
-        FDTSitem.NetTimberVolumeOffered_MBM = Value4TextBox.Text
-        FDTSitem.NetTimberVolumeSold_MBM = Value5TextBox.Text
-        FDTSitem.NonTimberValueHarvested_NotMBM = Value6TextBox.Text
-        FDTSitem.VolumeCutInTrespass_MBM = Value7TextBox.Text
-        FDTSitem.ValueCutInTrespass = Value8TextBox.Text
-        FDTSitem.VolumeFreeUsePermits_MBM = Value9TextBox.Text
-        FDTSitem.ValueFreeUsePermits = Value10TextBox.Text
+        FDTSitem.GrossTimberVolumeHarvested_MBM = Val(Value1TextBox.Text)
+        FDTSitem.TimberValueHarvested = Val(Value2TextBox.Text)
+        FDTSitem.TimberAcresHarvested = Val(Value3TextBox.Text)
+        FDTSitem.NetTimberVolumeOffered_MBM = Val(Value4TextBox.Text)
+        FDTSitem.NetTimberVolumeSold_MBM = Val(Value5TextBox.Text)
+        FDTSitem.NonTimberValueHarvested_NotMBM = Val(Value6TextBox.Text)
+        FDTSitem.VolumeCutInTrespass_MBM = Val(Value7TextBox.Text)
+        FDTSitem.ValueCutInTrespass = Val(Value8TextBox.Text)
+        FDTSitem.VolumeFreeUsePermits_MBM = Val(Value9TextBox.Text)
+        FDTSitem.ValueFreeUsePermits = Val(Value10TextBox.Text)
         FDTSitem.Comments = CommentsTextBox.Text
         Logger.Debug("X---X CollectTSAnnualReportData - End")
     End Sub

@@ -446,13 +446,13 @@ Public Class FMIPHistoryEditView
             .ReservationCode = ForestComboBox.SelectedValue.ToString
             .ForestClass = ManagementComboBox.SelectedValue.ToString
             .FMIPSegment = GetFMIPStatusTypeForString(CType(CategoryComboBox.SelectedValue, String))
-            ' CType from text throws InvalidCastException on an empty or non-numeric box, and
+            ' Val reads an empty or partly typed box as its leading number; CType throws
             ' OverflowException outside -32768 to 32767 for Int16 fields. Each keystroke runs
             ' this.
-            .FiscalYear = CType(Value1TextBox.Text, Int16)
-            .AvailableFunds = CType(Value2TextBox.Text, Single)
-            .UnavailableFunds = CType(Value3TextBox.Text, Single)
-            .ActualFunds = CType(Value4TextBox.Text, Single)
+            .FiscalYear = CType(Val(Value1TextBox.Text), Int16)
+            .AvailableFunds = CType(Val(Value2TextBox.Text), Single)
+            .UnavailableFunds = CType(Val(Value3TextBox.Text), Single)
+            .ActualFunds = CType(Val(Value4TextBox.Text), Single)
             .ProjectName = ProjectNameTextBox.Text
             .Comments = CommentsTextBox.Text
         End With
@@ -494,9 +494,9 @@ Public Class FMIPHistoryEditView
         With distributionitem
             ' All three values are parsed as Int16, so each must be a whole number from -32768 to
             ' 32767.
-            .FiscalYear = CType(Value2TextBox.Text, Int16)
-            .DistributionNumber = CType(Value3TextBox.Text, Int16)
-            .DistributionAmount = CType(Value4TextBox.Text, Int16)
+            .FiscalYear = CType(Val(Value2TextBox.Text), Int16)
+            .DistributionNumber = CType(Val(Value3TextBox.Text), Int16)
+            .DistributionAmount = CType(Val(Value4TextBox.Text), Int16)
             .Comments = CommentsTextBox.Text
         End With
         Logger.Debug("X---X CollectRegionDistributionData - Start")
@@ -509,10 +509,10 @@ Public Class FMIPHistoryEditView
             .ReservationCode = ForestComboBox.SelectedValue.ToString
             .ForestClass = ManagementComboBox.SelectedValue.ToString
             .FMIPSegment = GetFMIPStatusTypeForString(CType(CategoryComboBox.SelectedValue, String))
-            .StartYear = CType(Value1TextBox.Text, Int16)
-            .CompletionYear = CType(Value2TextBox.Text, Int16)
-            .FMIPDollars = CType(Value3TextBox.Text, Single)
-            .LocalDollars = CType(Value4TextBox.Text, Single)
+            .StartYear = CType(Val(Value1TextBox.Text), Int16)
+            .CompletionYear = CType(Val(Value2TextBox.Text), Int16)
+            .FMIPDollars = CType(Val(Value3TextBox.Text), Single)
+            .LocalDollars = CType(Val(Value4TextBox.Text), Single)
             .ProjectName = ProjectNameTextBox.Text
             .Comments = CommentsTextBox.Text
         End With

@@ -551,11 +551,9 @@ Partial Public Class RibbonFormMain
     Private Sub C1CommandTaskGuideContents_Click(ByVal sender As System.Object, ByVal e As C1.Win.C1Command.ClickEventArgs) Handles C1CommandTaskGuideContents.Click
         Logger.Debug("X---X C1CommandTaskGuideContents_Click - Start")
         Try
-            ' Only NullReferenceException is caught here, unlike the ribbon Help button and the
-            ' Index and Search commands. Any other exception from ShowExternalHelp propagates out
-            ' of this handler.
+            ' As with the ribbon Help button, a missing help file becomes a message box.
             Me.C1DynamicHelpTaskGuide.ShowExternalHelp(C1.Win.C1DynamicHelp.HelpTab.Contents)
-        Catch ex1 As System.NullReferenceException
+        Catch ex1 As System.Exception
             MessageBox.Show("Table of Contents for Help not available.")
         End Try
         Logger.Debug("X---X C1CommandTaskGuideContents_Click - End")

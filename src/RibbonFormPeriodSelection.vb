@@ -49,7 +49,7 @@ Public Class RibbonFormPeriodSelection
         ' Matches row 0 so the year is set even if the user never changes rows.
         DialogSelectedFiscalYear = Now.Year + 1
 
-        RadioButtonQuarter1.Select()
+        RadioButtonQuarter1.Checked = True
 
 
         Logger.Debug("X---X RibbonFormPeriodSelection_Load - End")

@@ -297,7 +297,7 @@ Public Class StateMainFormForestDevelopment
         Logger.Debug("X---X UpdateFDActionListUI - Start")
         ' A list is shown only for the currently selected region. Otherwise the panel empties and
         ' no mode button stays pressed.
-        If Not Me.FDListView Is Nothing AndAlso Me.FDListView.RegionCode.Equals(Me.StateForm.AppState.SelectedRegion.RegionCode) Then
+        If Not Me.FDListView Is Nothing AndAlso Me.StateForm.AppState.SelectedRegion IsNot Nothing AndAlso Me.FDListView.RegionCode.Equals(Me.StateForm.AppState.SelectedRegion.RegionCode) Then
             Me.FDListView.Dock = DockStyle.Fill
             If Not Me.StateForm.FDActionsListPanel.Controls.Contains(Me.FDListView) Then
                 ' Region "North" in Inventory mode, for example, gives "North Forest Development

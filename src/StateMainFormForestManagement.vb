@@ -271,9 +271,8 @@ Public Class StateMainFormForestManagement
     Public Sub ProcessFMIPModeAction(mode As FMIPModeType)
         Logger.Debug("X---X ProcessFMIPModeAction - Start")
         ' Re-selecting the current mode does nothing, so the open list and edit views survive.
-        ' Switching between project and regional distributions keeps the Distributions mode, so it
-        ' also rebuilds nothing here.
-        If mode <> StateSelectedMode Then
+        ' Switching between project and regional distributions rebuilds the list for the new kind.
+        If mode <> StateSelectedMode OrElse (FMIPHistoryListView IsNot Nothing AndAlso mode = FMIPModeType.Distributions AndAlso FMIPHistoryListView.ViewMode <> StateHistoryContentType) Then
             Select Case mode
                 Case FMIPModeType.Status
                     ' Switching with unsaved edits is refused. The message still names the pending
@@ -518,7 +517,7 @@ Public Class StateMainFormForestManagement
         Logger.Debug("X---X UpdateFMIPHistoryListUI - Start")
         ' A list built for another region is not shown. The panel is emptied and the mode buttons
         ' are unpressed instead.
-        If FMIPHistoryListView IsNot Nothing AndAlso FMIPHistoryListView.RegionCode.Equals(StateForm.AppState.SelectedRegion.RegionCode) Then
+        If FMIPHistoryListView IsNot Nothing AndAlso StateForm.AppState.SelectedRegion IsNot Nothing AndAlso FMIPHistoryListView.RegionCode.Equals(StateForm.AppState.SelectedRegion.RegionCode) Then
             StateForm.FMIPListPanel.Visible = True
             FMIPHistoryListView.Dock = DockStyle.Fill
             If Not StateForm.FMIPListPanel.Controls.Contains(FMIPHistoryListView) Then

@@ -186,7 +186,7 @@ Public Class StateMainFormTimberSales
   Private Sub UpdateTSActionListUI()
     Logger.Debug("X---X UpdateTSActionListUI - Start")
 
-    If TSListView IsNot Nothing AndAlso TSListView.RegionCode.Equals(StateForm.AppState.SelectedRegion.RegionCode) Then
+    If TSListView IsNot Nothing AndAlso StateForm.AppState.SelectedRegion IsNot Nothing AndAlso TSListView.RegionCode.Equals(StateForm.AppState.SelectedRegion.RegionCode) Then
       TSListView.Dock = DockStyle.Fill
       If Not StateForm.TSActionsListPanel.Controls.Contains(TSListView) Then
         StateForm.TSActionsListPanel.Text = String.Format("{0} Timber Sales", StateForm.AppState.SelectedRegion.Name)
