@@ -1,6 +1,9 @@
 Imports System.IO
 Imports Mono.Data.Sqlite
 
+' The program keeps its settings, user and forms in process-wide state, so tests run one at a time.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
 ''' <summary>
 ''' Makes a fresh data store and user file (schema from src/Data, sample rows from stubs/data) in a temporary
 ''' folder and points the program's settings at them, as stubs/data/make-data.sh does for the start command.
