@@ -119,7 +119,7 @@ Public Class InFoDatUser
             Call Context.Read()
 
             Using BypassPropertyChecks
-              UserName = Context.GetString("UserName")
+              Me.UserName = Context.GetString("UserName")
               FullName = Context.GetString("FullName")
               Password = Context.GetString("Password")
             End Using

@@ -42,7 +42,7 @@ Namespace My
         
         <Global.System.Configuration.UserScopedSettingAttribute(),  _
          Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
-         Global.System.Configuration.DefaultSettingValueAttribute("\\fileserver.example\share\infodat\data\InfoData2013_20151022.mdb")>  _
+         Global.System.Configuration.DefaultSettingValueAttribute("data/InFoDat.mdb")>  _
         Public Property InFoDatDataStoreFile() As String
             Get
                 Return CType(Me("InFoDatDataStoreFile"),String)
@@ -78,7 +78,7 @@ Namespace My
         
         <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
          Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
-         Global.System.Configuration.DefaultSettingValueAttribute("C:\Projects\BOFRP\Databases\InFoDat Database\VALVIVANUserList.bofrp")>  _
+         Global.System.Configuration.DefaultSettingValueAttribute("data/InFoDatUsers.bofrp")>  _
         Public ReadOnly Property InFoDatUserFile() As String
             Get
                 Return CType(Me("InFoDatUserFile"),String)
