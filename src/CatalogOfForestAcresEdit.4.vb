@@ -50,11 +50,11 @@ Partial Public Class CatalogOfForestAcresEdit
         ' Non Reserved Accessible
         If FLNonResUnrvInaccTi <> CDbl(MaskedTextBoxUNRVAccs.Text) Then BreakdownSum.Add("[Box (6)]  Unreserved - Accessible not equal to breakdown", )
         ' Non Reserved Inaccessible
-        If FLNonResResvAccsWood <> CDbl(MaskedTextBoxUNRVInac.Text) Then BreakdownSum.Add("[Box (7)]  Unreserved - Inaccessible - Woodland not equal to breakdown", )
+        If FLNonResResvAccsWood <> CDbl(MaskedTextBoxUNRVInac.Text) Then BreakdownSum.Add("[Box (7)]  Unreserved - Inaccessible not equal to breakdown", )
         ' Reserved Accessible
-        If FLNonResUnrvInaccTiProd <> CDbl(MaskedTextBoxRESVAccs.Text) Then BreakdownSum.Add("[Box (8)]  Reserved - Accessible - Woodland not equal to breakdown", )
+        If FLNonResUnrvInaccTiProd <> CDbl(MaskedTextBoxRESVAccs.Text) Then BreakdownSum.Add("[Box (8)]  Reserved - Accessible not equal to breakdown", )
         ' Reserved Inaccessible
-        If FLNonResResvInaccTi <> CDbl(MaskedTextBoxRESVInac.Text) Then BreakdownSum.Add("[Box (9)]  Reserved - Inaccessible - Woodland not equal to breakdown", )
+        If FLNonResResvInaccTi <> CDbl(MaskedTextBoxRESVInac.Text) Then BreakdownSum.Add("[Box (9)]  Reserved - Inaccessible not equal to breakdown", )
         ' Non Reserved Accessible Timber
         If FLNonResUnrvInaccWo <> CDbl(MaskedTextBoxUNRVAccsTimb.Text) Then BreakdownSum.Add("[Box (10)]  Unreserved - Accessible - Timber not equal to breakdown", )
         ' Non Reserved Accessible Woodland
