@@ -250,55 +250,55 @@ Public Class FD01RegionAccomplishments
                            Aggregate("ReservationTotalFundsAllocated",
                                      "Fields!FundingAllocationX.Value",
                                      group.DataBinding,
-                                     RunningEnum.All,
+                                     RunningEnum.Group,
                                      AggregateFuncEnum.Sum))
         aggregates.Add(New C1.C1Preview.DataBinding.
                            Aggregate("ReservationTotalPlantingAcres",
                                      "Fields!PlantingAcresX.Value",
                                      group.DataBinding,
-                                     RunningEnum.All,
+                                     RunningEnum.Group,
                                      AggregateFuncEnum.Sum))
         aggregates.Add(New C1.C1Preview.DataBinding.
                            Aggregate("ReservationTotalPlantingCosts",
                                      "Fields!PlantingCostsX.Value",
                                      group.DataBinding,
-                                     RunningEnum.All,
+                                     RunningEnum.Group,
                                      AggregateFuncEnum.Sum))
         aggregates.Add(New C1.C1Preview.DataBinding.
                            Aggregate("ReservationTotalPrecommercialThinAcres",
                                      "Fields!PrecommercialThinAcresX.Value",
                                      group.DataBinding,
-                                     RunningEnum.All,
+                                     RunningEnum.Group,
                                      AggregateFuncEnum.Sum))
         aggregates.Add(New C1.C1Preview.DataBinding.
                            Aggregate("ReservationTotalPrecommercialThinCosts",
                                      "Fields!PrecommercialThinCostsX.Value",
                                      group.DataBinding,
-                                     RunningEnum.All,
+                                     RunningEnum.Group,
                                      AggregateFuncEnum.Sum))
         aggregates.Add(New C1.C1Preview.DataBinding.
                            Aggregate("ReservationTotalOtherProjectAcres",
                                      "Fields!OtherProjectAcresX.Value",
                                      group.DataBinding,
-                                     RunningEnum.All,
+                                     RunningEnum.Group,
                                      AggregateFuncEnum.Sum))
         aggregates.Add(New C1.C1Preview.DataBinding.
                            Aggregate("ReservationTotalOtherProjectCosts",
                                      "Fields!OtherProjectCostsX.Value",
                                      group.DataBinding,
-                                     RunningEnum.All,
+                                     RunningEnum.Group,
                                      AggregateFuncEnum.Sum))
         aggregates.Add(New C1.C1Preview.DataBinding.
                            Aggregate("ReservationTotalAdminCosts",
                                      "Fields!AdminCostsX.Value",
                                      group.DataBinding,
-                                     RunningEnum.All,
+                                     RunningEnum.Group,
                                      AggregateFuncEnum.Sum))
         aggregates.Add(New C1.C1Preview.DataBinding.
                            Aggregate("ReservationTotalCarryoverFunds",
                                      "Fields!CarryoverFundsX.Value",
                                      group.DataBinding,
-                                     RunningEnum.All,
+                                     RunningEnum.Group,
                                      AggregateFuncEnum.Sum))
     End Sub
 

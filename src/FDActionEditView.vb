@@ -268,24 +268,24 @@ Public Class FDActionEditView
         Logger.Debug("X---X Value6TextBox_LostFocus - Start")
         Dim dataType As String = ""
         Dim flgPassCheck As Boolean
-        Dim checkMessage As String = ""
-        ' Every mode maps to "String", and checkBoxValue always passes that type. The message
-        ' below is never shown for this field in the current modes.
+        Dim checkMessage As String = "Value not numeric. Valued cleared"
+        ' Value6 holds text only in Accomplishments (Other Projects Type).
         Select Case ReportMode
             Case FDTSModeType.Accomplishments
                 dataType = "String"
             Case FDTSModeType.Inventory
-                dataType = "String"
+                dataType = "Numeric"
             Case FDTSModeType.Requests
-                dataType = "String"
+                dataType = "Numeric"
             Case FDTSModeType.TimberSales
-                dataType = "String"
+                dataType = "Numeric"
         End Select
 
         checkBoxValue(dataType, Value6TextBox.Text, flgPassCheck, checkMessage)
         If Not flgPassCheck Then
             MsgBox(checkMessage)
-            Value5TextBox.Focus()
+            Value6TextBox.Text = ""
+            Value6TextBox.Focus()
         End If
 
         Logger.Debug("X---X Value6TextBox_LostFocus - End")
@@ -335,6 +335,8 @@ Public Class FDActionEditView
         PassCheck = True
         Select Case DataType
             Case "String"
+            Case "Numeric"
+                If TextBoxValue <> "" AndAlso Not IsNumeric(TextBoxValue) Then PassCheck = False
             Case "Dollars"
                 If Not IsNumeric(TextBoxValue) Then
                     PassCheck = False
