@@ -492,11 +492,10 @@ Public Class FMIPHistoryEditView
     Private Sub CollectRegionDistributionData(ByVal distributionitem As FMIPRegionDistributionItem)
         Logger.Debug("X---X CollectRegionDistributionData - Start")
         With distributionitem
-            ' All three values are parsed as Int16, so each must be a whole number from -32768 to
-            ' 32767.
+            ' The year and number are parsed as Int16 (-32768 to 32767); the amount is a whole Integer.
             .FiscalYear = CType(Val(Value2TextBox.Text), Int16)
             .DistributionNumber = CType(Val(Value3TextBox.Text), Int16)
-            .DistributionAmount = CType(Val(Value4TextBox.Text), Int16)
+            .DistributionAmount = CType(Val(Value4TextBox.Text), Integer)
             .Comments = CommentsTextBox.Text
         End With
         Logger.Debug("X---X CollectRegionDistributionData - Start")

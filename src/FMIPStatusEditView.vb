@@ -59,6 +59,9 @@ Public Class FMIPStatusEditView
     'Connection Manager used to maintain the connection
     Private DataConnectionManager As ConnectionManager(Of OleDbConnection)
 
+    ' Set by LoadComponentVolumnData when the fiscal year has no FMIP_StatusDetails row yet.
+    Private StatusRowIsNew As Boolean
+
     Private Logger As ILog
 
 #Region "Public Properties"
@@ -503,10 +506,12 @@ Public Class FMIPStatusEditView
 
             'Create for query
             Using dr As OleDbDataReader = myCommand.ExecuteReader()
-                ' The reader is advanced once and its result is not checked. This assumes exactly
-                ' one row exists for the reservation, forest class and fiscal year. Only the first
-                ' row is shown.
-                dr.Read()
+                ' Only the first row is shown. A year without a row keeps the cleared boxes, and
+                ' UpdateComponentData adds the row before its UPDATE.
+                If Not dr.Read() Then
+                    StatusRowIsNew = True
+                    Return
+                End If
                 'Capture Fields
                 If Not dr.IsDBNull(dr.GetOrdinal("PlanPeriodStart")) Then
                     ' GetInt16 requires these year columns to be Short (Integer in Access). Any
@@ -770,6 +775,18 @@ Public Class FMIPStatusEditView
         'Create new connection to CurrentDB
         DataConnectionManager = ConnectionManager(Of OleDbConnection).GetManager(CurrentDBConnection, False)
 
+        If StatusRowIsNew Then
+            Using ins As OleDbCommand = DataConnectionManager.Connection.CreateCommand()
+                ins.CommandText = "INSERT INTO FMIP_StatusDetails (ReservationID, ReservationCode, ForestClass, FiscalYear, PlanningYear) SELECT ReservationID, ReservationCode, ?, ?, ? FROM Reservations WHERE ReservationCode=?"
+                ins.Parameters.AddWithValue("ForestClass", ForestTypeCode)
+                ins.Parameters.AddWithValue("FiscalYear", CurrentPlanYear)
+                ins.Parameters.AddWithValue("PlanningYear", CurrentPlanYear)
+                ins.Parameters.AddWithValue("ReservationCode", ReservationCode)
+                ins.ExecuteNonQuery()
+            End Using
+            StatusRowIsNew = False
+        End If
+
         'Get CurrentFMIP Data
         Using myCommand As OleDbCommand = DataConnectionManager.Connection.CreateCommand()
             myCommand.CommandText = myCommandText
@@ -783,8 +800,7 @@ Public Class FMIPStatusEditView
 
     Private Sub DoInsertUpdate(ByVal cm As OleDbCommand)
         Logger.Debug("X---X DoInsertUpdate - Start")
-        ' This only runs an UPDATE. If no FMIP_StatusDetails row exists for the reservation,
-        ' forest class and fiscal year, zero rows change and no error is raised.
+        ' Runs the UPDATE; a row for a new year was added just before by UpdateComponentData.
         With cm
             .CommandType = CommandType.Text
 
