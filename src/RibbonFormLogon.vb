@@ -28,7 +28,7 @@ Public Class RibbonFormLogon
     End Property
     Public ReadOnly Property ChangePasswordRequested() As Boolean
         Get
-            Return C1CheckBoxChangePassword.Checked
+            Return C1CheckBoxChangePassword.Checked AndAlso Not String.IsNullOrEmpty(FormNewPassword)
         End Get
     End Property
     Private Sub RibbonFormLogon_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
