@@ -196,19 +196,23 @@ Public Class StartupTests
     <Fact>
     Public Sub ExitClosesTheWindowAndTheApplicationExitSavesTheSettings()
         Dim started As Date = Now
-        Using app As New StartedApp()
-            app.Click("RibbonButtonAppMenuExit")
-            Assert.True(app.Main.IsDisposed)
-            ' Application.Run raises ApplicationExit once the main window has closed.
-            GetType(InFoDatApplicationContext).GetMethod("InFoDatApplicationContext_ApplicationExit", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(app.Context, {Nothing, EventArgs.Empty})
-            InFoDat.My.MySettings.Default.Reload()
-            Assert.Equal(app.Store, InFoDat.My.MySettings.Default.InFoDatDataStoreFile)
-        End Using
-        ' The test host's own saved settings are removed again.
-        Dim folder As String = Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData)
-        For Each saved As String In Directory.GetFiles(folder, "user.config", SearchOption.AllDirectories).Where(Function(f) File.GetLastWriteTime(f) >= started)
-            File.Delete(saved)
-        Next
+        Try
+            Using app As New StartedApp()
+                app.Click("RibbonButtonAppMenuExit")
+                Assert.True(app.Main.IsDisposed)
+                ' Application.Run raises ApplicationExit once the main window has closed.
+                GetType(InFoDatApplicationContext).GetMethod("InFoDatApplicationContext_ApplicationExit", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(app.Context, {Nothing, EventArgs.Empty})
+                InFoDat.My.MySettings.Default.Reload()
+                Assert.Equal(app.Store, InFoDat.My.MySettings.Default.InFoDatDataStoreFile)
+                Assert.NotEmpty(InFoDat.My.MySettings.Default.InFoDatApplicationTheme)
+            End Using
+        Finally
+            ' The test host's own saved settings are removed again.
+            Dim folder As String = Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData)
+            For Each saved As String In Directory.GetFiles(folder, "user.config", SearchOption.AllDirectories).Where(Function(f) File.GetLastWriteTime(f) >= started)
+                File.Delete(saved)
+            Next
+        End Try
     End Sub
 
 End Class
