@@ -78,13 +78,7 @@ Public Class CatalogOfForestAcresTests
     <InlineData("CFA05NationalListing", "93,500", "\| TRUST RESERVATIONS TOTALS +\|\n\| +216,300 \| 124,300 \| +92,000 \|", "\| +244,450 \| 144,450 \| +100,000 \|")>
     <InlineData("CFA06NationalSummary", "93,500", "\| TRUST RESERVATIONS +\|\n\| Northwest Region +\|\n\| +126,400 \|[^\n]*\n(.*\n){3}\| Southwest Region +\|\n\| +89,900 \|", "\| +244,450 \| 144,450 \| +100,000 \|")>
     Public Sub ReportListsTheYearsRowsGroupedAndTotalled(report As String, absent As String, group As String, total As String)
-        Dim document As IInFoDatReport = CType(Activator.CreateInstance(GetType(IInFoDatReport).Assembly.GetType("InFoDat." & report)), IInFoDatReport)
-        document.ConnectionString = ConnectionStringFor(MakeDataFiles())
-        document.RegionCode = "NW"
-        document.RegionName = "Northwest Region"
-        document.ReportYear = 2015
-        document.BuildReport()
-        Dim text As String = CType(document, C1.C1Preview.C1PrintDocument).GeneratedText.Replace(vbCrLf, vbLf)
+        Dim text As String = ReportText(report)
         Assert.DoesNotMatch(absent, text)
         Assert.Matches(group, text)
         Assert.Matches("REPORT TOTALS +\|\n" & total, text)
@@ -159,8 +153,7 @@ Friend Class CFATab
 
     Private Sub Answerer_Tick(sender As Object, e As EventArgs) Handles Answerer.Tick
         For Each dialog As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Modal).ToList()
-            Messages.AddRange(dialog.GetType().GetFields(BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.DeclaredOnly).
-                              Where(Function(f) f.FieldType Is GetType(String)).Select(Function(f) CStr(f.GetValue(dialog))).Where(Function(s) Not String.IsNullOrEmpty(s)))
+            Messages.AddRange(DialogTexts(dialog))
             dialog.DialogResult = Answer
         Next
     End Sub

@@ -77,7 +77,7 @@ Public Class ForestDevelopmentTests
     <InlineData("FD05NationalInventory", "\n\| Northwest Region +\| +2 \| +1,600 \| 1,100 \|", "\| +\| +2 \| +1,600 \| 1,100 \|")>
     <InlineData("FD06NationalRequests", "\n\| Northwest Region +\| +\$34,000 \| +\$17,000 \|", "\| +\| +\$34,000 \| +\$17,000 \|")>
     Public Sub ReportListsTheSampleRowsGroupedAndTotalled(report As String, group As String, total As String)
-        Dim text As String = FDTSViews.Report(report)
+        Dim text As String = ReportText(report)
         Assert.Matches(group, text)
         Assert.Matches("REPORT TOTALS[^\n]*\n" & total, text)
     End Sub
@@ -183,22 +183,10 @@ Friend Class FDTSViews
 
     Private Sub Answerer_Tick(sender As Object, e As EventArgs) Handles Answerer.Tick
         For Each dialog As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Modal).ToList()
-            Messages.AddRange(dialog.GetType().GetFields(BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.DeclaredOnly).
-                              Where(Function(f) f.FieldType Is GetType(String)).Select(Function(f) CStr(f.GetValue(dialog))).Where(Function(s) s IsNot Nothing AndAlso s.Length > 0))
+            Messages.AddRange(DialogTexts(dialog))
             dialog.Close()
         Next
     End Sub
-
-    ''' <summary>Sets a report up as StateMainForm.ProcessReport does for region NW and 2015, builds it and returns its text.</summary>
-    Public Shared Function Report(name As String) As String
-        Dim built As IInFoDatReport = CType(Activator.CreateInstance(GetType(IInFoDatReport).Assembly.GetType("InFoDat." & name)), IInFoDatReport)
-        built.ConnectionString = ConnectionStringFor(MakeDataFiles())
-        built.RegionCode = "NW"
-        built.RegionName = "Northwest Region"
-        built.ReportYear = 2015
-        built.BuildReport()
-        Return CType(built, C1.C1Preview.C1PrintDocument).GeneratedText.Replace(vbCrLf, vbLf)
-    End Function
 
     Public Sub Dispose() Implements IDisposable.Dispose
         Answerer.Dispose()

@@ -276,8 +276,7 @@ Friend Class FmipTab
             If Answers.Count > 0 Then
                 Answers.Dequeue()(dialog)
             Else
-                Messages.AddRange(dialog.GetType().GetFields(BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.DeclaredOnly).
-                                  Where(Function(f) f.FieldType Is GetType(String)).Select(Function(f) CStr(f.GetValue(dialog))).Where(Function(s) Not String.IsNullOrEmpty(s)))
+                Messages.AddRange(DialogTexts(dialog))
                 dialog.Close()
             End If
         Next

@@ -1,4 +1,5 @@
 Imports System.IO
+Imports System.Reflection
 Imports Mono.Data.Sqlite
 
 ' The program keeps its settings, user and forms in process-wide state, so tests run one at a time.
@@ -35,6 +36,26 @@ Public Module TestData
     ''' <summary>The Jet-form connection string the program's DataStore builds for a file.</summary>
     Public Function ConnectionStringFor(file As String) As String
         Return New InFoDat.DataStore With {.DataSource = file}.ConnectionString
+    End Function
+
+    ''' <summary>
+    ''' Sets a report up as StateMainForm.ProcessReport does for region NW and 2015 on fresh sample files, builds it
+    ''' and returns its generated text.
+    ''' </summary>
+    Public Function ReportText(name As String) As String
+        Dim report As InFoDat.IInFoDatReport = CType(Activator.CreateInstance(GetType(InFoDat.IInFoDatReport).Assembly.GetType("InFoDat." & name)), InFoDat.IInFoDatReport)
+        report.ConnectionString = ConnectionStringFor(MakeDataFiles())
+        report.RegionCode = "NW"
+        report.RegionName = "Northwest Region"
+        report.ReportYear = 2015
+        report.BuildReport()
+        Return CType(report, C1.C1Preview.C1PrintDocument).GeneratedText.Replace(vbCrLf, vbLf)
+    End Function
+
+    ''' <summary>The texts a modal dialog holds (a message box's message and caption), for timers that answer it.</summary>
+    Public Function DialogTexts(dialog As Form) As IEnumerable(Of String)
+        Return dialog.GetType().GetFields(BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.DeclaredOnly).
+            Where(Function(f) f.FieldType Is GetType(String)).Select(Function(f) CStr(f.GetValue(dialog))).Where(Function(s) Not String.IsNullOrEmpty(s))
     End Function
 
     Private Sub RunScripts(file As String, ParamArray scripts As String())

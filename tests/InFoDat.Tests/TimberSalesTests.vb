@@ -44,7 +44,7 @@ Public Class TimberSalesTests
 
     <Fact>
     Public Sub NationalSummaryTotalsEachRegion()
-        Dim text As String = FDTSViews.Report("TS02NationalSummary")
+        Dim text As String = ReportText("TS02NationalSummary")
         Assert.Matches("\| Northwest Region +\| +30,200 \| +\$5,830,000 \| +2,200 \|", text)
         Assert.Matches("\| Southwest Region +\| +1,400 \| +\$150,000 \| +250 \|", text)
         Assert.Matches("REPORT TOTALS[^\n]*\n\| +\| +31,600 \| +\$5,980,000 \| +2,450 \|", text)
