@@ -103,6 +103,19 @@ Public NotInheritable Class AboutBox
 	Private Sub CopyInfoButton_Click(sender As Object, e As EventArgs) Handles CopyInfoButton.Click
 		Logger.Debug("X---X CopyInfoButton_Click - Start")
 
+		' The box's information as text, one line each, then one line per module.
+		Dim info As New System.Text.StringBuilder()
+		info.AppendLine(String.Format("{0}: {1}", ProductNameLabel.Text, ProductNameText.Text))
+		info.AppendLine(String.Format("{0}: {1}", ProductDescriptionLabel.Text, ProductDescriptionText.Text))
+		info.AppendLine(String.Format("{0}: {1}", ProductVersionLabel.Text, ProductVersionText.Text))
+		info.AppendLine(CompanyNameText.Text)
+		info.AppendLine(CopyrightText.Text)
+		info.AppendLine(String.Format("{0}: {1}", NetVersonLabel.Text, NetVersionText.Text))
+		info.AppendLine(ModulesLabel.Text & ":")
+		For Each item As ListViewItem In ModuleListView.Items
+			info.AppendLine(String.Format("  {0} {1}", item.Text, item.SubItems(1).Text))
+		Next
+		Clipboard.SetText(info.ToString())
 		Logger.Debug("X---X CopyInfoButton_Click - End")
 
 	End Sub
@@ -138,6 +151,11 @@ Public NotInheritable Class AboutBox
 		ProductVersionText.Text = ApplicationVersion
 		CompanyNameText.Text = ApplicationCompany
 		CopyrightText.Text = ApplicationCopyRight
+		' The program itself, then each library it is built against.
+		Dim program As System.Reflection.Assembly = System.Reflection.Assembly.GetExecutingAssembly()
+		For Each assemblyName As System.Reflection.AssemblyName In {program.GetName()}.Concat(program.GetReferencedAssemblies())
+			AddModule(assemblyName.Name, assemblyName.Version.ToString())
+		Next
 		' ImageRuntimeVersion is the CLR version the entry assembly was built against, not the
 		' installed framework release; every 4.x build reports v4.0.30319.
 		NetVersionText.Text = System.Reflection.Assembly.GetEntryAssembly().ImageRuntimeVersion

@@ -272,10 +272,10 @@ Partial Public Class CatalogOfForestAcresEdit
     Private Sub OnLeaveCFAMaskedTextBox(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MaskedTextBoxReservationAcres.Leave, MaskedTextBoxForestAcres.Leave, MaskedTextBoxNonForestAcres.Leave, MaskedTextBoxUnrvAcres.Leave, MaskedTextBoxUNRVAccs.Leave, MaskedTextBoxUNRVAccsTimb.Leave, MaskedTextBoxUNRVAccsWood.Leave, MaskedTextBoxUNRVAccsTimbComm.Leave, MaskedTextBoxUNRVAccsTimbNcom.Leave, MaskedTextBoxUNRVAccsWoodComm.Leave, MaskedTextBoxUNRVAccsWoodNcom.Leave, MaskedTextBoxUNRVInac.Leave, MaskedTextBoxUNRVInacTimb.Leave, MaskedTextBoxUNRVInacWood.Leave, MaskedTextBoxUNRVInacTimbProd.Leave, MaskedTextBoxUNRVInacTimbUnpr.Leave, MaskedTextBoxUNRVInacWoodProd.Leave, MaskedTextBoxUNRVInacWoodUnpr.Leave, MaskedTextBoxResvAcres.Leave, MaskedTextBoxRESVAccs.Leave, MaskedTextBoxRESVInac.Leave, MaskedTextBoxRESVAccsTimb.Leave, MaskedTextBoxRESVAccsWood.Leave, MaskedTextBoxRESVAccsTimbProd.Leave, MaskedTextBoxRESVAccsTimbUnpr.Leave, MaskedTextBoxRESVAccsWoodProd.Leave, MaskedTextBoxRESVAccsWoodUnpr.Leave, MaskedTextBoxRESVInacWood.Leave, MaskedTextBoxRESVInacTimbProd.Leave, MaskedTextBoxRESVInacTimbUnpr.Leave, MaskedTextBoxRESVInacWoodProd.Leave, MaskedTextBoxRESVInacTimb.Leave, MaskedTextBoxRESVInacWoodUnpr.Leave
         Logger.Debug("X---X OnLeaveCFAMaskedTextBox - Start")
 
-        ' An empty box becomes a formatted zero, so no empty text reaches the CType conversions in
-        ' DoInsertUpdate. If the rewrite changes the text, TextChanged fires and marks the panel
-        ' as changed.
-        If Not String.IsNullOrEmpty(CType(sender, MaskedTextBox).Text) Then
+        ' An empty or not-numeric box becomes a formatted zero, so no such text reaches the CType
+        ' conversions in DoInsertUpdate. If the rewrite changes the text, TextChanged fires and
+        ' marks the panel as changed.
+        If IsNumeric(CType(sender, MaskedTextBox).Text) Then
             CType(sender, MaskedTextBox).Text = FormatAcreNumber(CType(sender, MaskedTextBox).Text)
         Else
             CType(sender, MaskedTextBox).Text = FormatAcreNumber(0.0.ToString)

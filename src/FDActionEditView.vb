@@ -44,8 +44,8 @@ Public Class FDActionEditView
     Private ViewHistoryItem As IFDAnnualReportItem
 
     ''' <summary>
-    ''' The item is kept by reference and every edit is written straight into it. The caller sees
-    ''' those changes even when the user presses Cancel and declines to save.
+    ''' The item is kept by reference and every edit is written straight into it. When the view
+    ''' closes, the caller rebuilds its list from the data store, so a declined save leaves no trace.
     ''' </summary>
     Public Sub New(ByVal historyItem As IFDAnnualReportItem)
         ' This call is required by the Windows Form Designer.
@@ -490,7 +490,7 @@ Public Class FDActionEditView
         Logger.Debug("X---X UnsavedDataWarning - Start")
         Dim caption As String
         caption = "Save Changes"
-        ' Answering No keeps the edits in the item and only logs the cancellation.
+        ' Answering No only logs; the list is rebuilt from the data store when the view closes.
         If System.Windows.Forms.MessageBox.Show("Data Changed but not saved. Do you want to save?", caption, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.Yes Then
             SaveHistoryItem()
         Else
@@ -646,17 +646,17 @@ Public Class FDActionEditView
         ' The funding combo is disabled when its list is empty, and SelectedValue is then Nothing.
         ' A selection is required before this line runs.
         FDTSitem.FundingSource = FundingSourceComboBox.SelectedValue.ToString()
-        FDTSitem.FundingAllocation = Val(Value1TextBox.Text)
-        FDTSitem.PlantingAcres = Val(Value2TextBox.Text)
-        FDTSitem.PlantingCosts = Val(Value3TextBox.Text)
-        FDTSitem.PrecommercialThinAcres = Val(Value4TextBox.Text)
-        FDTSitem.PrecommercialThinCosts = Val(Value5TextBox.Text)
+        FDTSitem.FundingAllocation = NumberInBox(Value1TextBox.Text)
+        FDTSitem.PlantingAcres = NumberInBox(Value2TextBox.Text)
+        FDTSitem.PlantingCosts = NumberInBox(Value3TextBox.Text)
+        FDTSitem.PrecommercialThinAcres = NumberInBox(Value4TextBox.Text)
+        FDTSitem.PrecommercialThinCosts = NumberInBox(Value5TextBox.Text)
         FDTSitem.OtherProjectDescription = Value6TextBox.Text
-        FDTSitem.OtherProjectAcres = Val(Value7TextBox.Text)
+        FDTSitem.OtherProjectAcres = NumberInBox(Value7TextBox.Text)
         FDTSitem.OtherProjectMetric = Value8TextBox.Text
-        FDTSitem.OtherProjectCosts = Val(Value9TextBox.Text)
-        FDTSitem.AdminCosts = Val(Value10TextBox.Text)
-        FDTSitem.CarryoverFunds = Val(Value11TextBox.Text)
+        FDTSitem.OtherProjectCosts = NumberInBox(Value9TextBox.Text)
+        FDTSitem.AdminCosts = NumberInBox(Value10TextBox.Text)
+        FDTSitem.CarryoverFunds = NumberInBox(Value11TextBox.Text)
         FDTSitem.Comments = CommentsTextBox.Text
         Logger.Debug("X---X CollectFDAccomplishmentData - End")
     End Sub
@@ -667,16 +667,16 @@ Public Class FDActionEditView
         FDTSitem.FiscalYear = CurrentPlanYear
         ' InventoryItems do not have funding source type
 
-        FDTSitem.BeginningReforestAcres = Val(Value1TextBox.Text)
-        FDTSitem.BeginningCFSIAcres = Val(Value2TextBox.Text)
-        FDTSitem.AccomplishedReforestAcres = Val(Value3TextBox.Text)
-        FDTSitem.AccomplishedCFSIAcres = Val(Value4TextBox.Text)
-        FDTSitem.AdminReductionReforestAcres = Val(Value5TextBox.Text)
-        FDTSitem.AdminReductionCFSIAcres = Val(Value6TextBox.Text)
-        FDTSitem.AccruedReforestAcres = Val(Value7TextBox.Text)
-        FDTSitem.AccruedCFSIAcres = Val(Value8TextBox.Text)
-        FDTSitem.EndingReforestAcres = Val(Value9TextBox.Text)
-        FDTSitem.EndingCFSIAcres = Val(Value10TextBox.Text)
+        FDTSitem.BeginningReforestAcres = NumberInBox(Value1TextBox.Text)
+        FDTSitem.BeginningCFSIAcres = NumberInBox(Value2TextBox.Text)
+        FDTSitem.AccomplishedReforestAcres = NumberInBox(Value3TextBox.Text)
+        FDTSitem.AccomplishedCFSIAcres = NumberInBox(Value4TextBox.Text)
+        FDTSitem.AdminReductionReforestAcres = NumberInBox(Value5TextBox.Text)
+        FDTSitem.AdminReductionCFSIAcres = NumberInBox(Value6TextBox.Text)
+        FDTSitem.AccruedReforestAcres = NumberInBox(Value7TextBox.Text)
+        FDTSitem.AccruedCFSIAcres = NumberInBox(Value8TextBox.Text)
+        FDTSitem.EndingReforestAcres = NumberInBox(Value9TextBox.Text)
+        FDTSitem.EndingCFSIAcres = NumberInBox(Value10TextBox.Text)
         FDTSitem.Comments = CommentsTextBox.Text
         Logger.Debug("X---X CollectFDInventoryData - End")
     End Sub
@@ -687,15 +687,15 @@ Public Class FDActionEditView
         FDTSitem.FiscalYear = CurrentPlanYear
         FDTSitem.FundingSource = FundingSourceComboBox.SelectedValue.ToString()
 
-        FDTSitem.TotalFundsRequested = Val(Value1TextBox.Text)
-        FDTSitem.PlantingFundsRequested = Val(Value2TextBox.Text)
-        FDTSitem.PrecommercialThinFundsRequested = Val(Value3TextBox.Text)
-        FDTSitem.OtherProjectsFundsRequested = Val(Value4TextBox.Text)
-        FDTSitem.AdminCostsRequested = Val(Value5TextBox.Text)
-        FDTSitem.EstPlantingAcres = Val(Value6TextBox.Text)
-        FDTSitem.EstPrecommercialThinAcres = Val(Value7TextBox.Text)
+        FDTSitem.TotalFundsRequested = NumberInBox(Value1TextBox.Text)
+        FDTSitem.PlantingFundsRequested = NumberInBox(Value2TextBox.Text)
+        FDTSitem.PrecommercialThinFundsRequested = NumberInBox(Value3TextBox.Text)
+        FDTSitem.OtherProjectsFundsRequested = NumberInBox(Value4TextBox.Text)
+        FDTSitem.AdminCostsRequested = NumberInBox(Value5TextBox.Text)
+        FDTSitem.EstPlantingAcres = NumberInBox(Value6TextBox.Text)
+        FDTSitem.EstPrecommercialThinAcres = NumberInBox(Value7TextBox.Text)
         FDTSitem.OtherProjectsType = Value8TextBox.Text
-        FDTSitem.OtherProjectsEstAcres = Val(Value9TextBox.Text)
+        FDTSitem.OtherProjectsEstAcres = NumberInBox(Value9TextBox.Text)
         FDTSitem.Comments = CommentsTextBox.Text
         Logger.Debug("X---X CollectFDPlannedProjectsData - End")
     End Sub
@@ -707,16 +707,16 @@ Public Class FDActionEditView
         FDTSitem.FiscalYear = CurrentPlanYear
         ' TSItems do not have funding source type
 
-        FDTSitem.GrossTimberVolumeHarvested_MBM = Val(Value1TextBox.Text)
-        FDTSitem.TimberValueHarvested = Val(Value2TextBox.Text)
-        FDTSitem.TimberAcresHarvested = Val(Value3TextBox.Text)
-        FDTSitem.NetTimberVolumeOffered_MBM = Val(Value4TextBox.Text)
-        FDTSitem.NetTimberVolumeSold_MBM = Val(Value5TextBox.Text)
-        FDTSitem.NonTimberValueHarvested_NotMBM = Val(Value6TextBox.Text)
-        FDTSitem.VolumeCutInTrespass_MBM = Val(Value7TextBox.Text)
-        FDTSitem.ValueCutInTrespass = Val(Value8TextBox.Text)
-        FDTSitem.VolumeFreeUsePermits_MBM = Val(Value9TextBox.Text)
-        FDTSitem.ValueFreeUsePermits = Val(Value10TextBox.Text)
+        FDTSitem.GrossTimberVolumeHarvested_MBM = NumberInBox(Value1TextBox.Text)
+        FDTSitem.TimberValueHarvested = NumberInBox(Value2TextBox.Text)
+        FDTSitem.TimberAcresHarvested = NumberInBox(Value3TextBox.Text)
+        FDTSitem.NetTimberVolumeOffered_MBM = NumberInBox(Value4TextBox.Text)
+        FDTSitem.NetTimberVolumeSold_MBM = NumberInBox(Value5TextBox.Text)
+        FDTSitem.NonTimberValueHarvested_NotMBM = NumberInBox(Value6TextBox.Text)
+        FDTSitem.VolumeCutInTrespass_MBM = NumberInBox(Value7TextBox.Text)
+        FDTSitem.ValueCutInTrespass = NumberInBox(Value8TextBox.Text)
+        FDTSitem.VolumeFreeUsePermits_MBM = NumberInBox(Value9TextBox.Text)
+        FDTSitem.ValueFreeUsePermits = NumberInBox(Value10TextBox.Text)
         FDTSitem.Comments = CommentsTextBox.Text
         Logger.Debug("X---X CollectTSAnnualReportData - End")
     End Sub

@@ -441,7 +441,7 @@ Public Class FMIP08ForestryStatusReportToCongressSummary
         ' without a value.
         With DataSchema.Aggregates
             ' Plan Years
-            .Add(New DataBinding.Aggregate("CategoryTotalPlanPeriodStart", "Fields!PlanPeriodStart.Value", group.DataBinding, DataBinding.RunningEnum.Group, DataBinding.AggregateFuncEnum.Sum))
+            .Add(New DataBinding.Aggregate("CategoryTotalPlanPeriodStart", "Fields!PlanPeriodStart.Value", group.DataBinding, DataBinding.RunningEnum.Group, DataBinding.AggregateFuncEnum.Max))
 
             ' Reforestation
             .Add(New DataBinding.Aggregate("CategoryTotalAccomplishedReforestAcres", "Fields!AccomplishedReforestAcres.Value", group.DataBinding, DataBinding.RunningEnum.Group))
@@ -477,7 +477,7 @@ Public Class FMIP08ForestryStatusReportToCongressSummary
         ' ReportTotalTotalAvailableMBM, and both sides use that spelling.
         With DataSchema.Aggregates
             ' Plan Years
-            .Add(New DataBinding.Aggregate("ReportTotalPlanPeriodStart", "Fields!PlanPeriodStart.Value", group.DataBinding, DataBinding.RunningEnum.None, DataBinding.AggregateFuncEnum.Sum))
+            .Add(New DataBinding.Aggregate("ReportTotalPlanPeriodStart", "Fields!PlanPeriodStart.Value", group.DataBinding, DataBinding.RunningEnum.None, DataBinding.AggregateFuncEnum.Max))
 
             ' Reforestation
             .Add(New DataBinding.Aggregate("ReportTotalAccomplishedReforestAcres", "Fields!AccomplishedReforestAcres.Value", group.DataBinding))

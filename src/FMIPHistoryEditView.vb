@@ -245,7 +245,7 @@ Public Class FMIPHistoryEditView
 
     Private Sub UnsavedDataWarning()
         Logger.Debug("X---X UnsavedDataWarning - Start")
-        ' Answering No only logs. The edits stay in the item object unsaved.
+        ' Answering No only logs; the list is rebuilt from the data store when the view closes.
         If MessageBox.Show("Data Changed but not saved. Do you want to save?", "Save Changes", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then
             SaveHistoryItem()
         Else
@@ -446,13 +446,13 @@ Public Class FMIPHistoryEditView
             .ReservationCode = ForestComboBox.SelectedValue.ToString
             .ForestClass = ManagementComboBox.SelectedValue.ToString
             .FMIPSegment = GetFMIPStatusTypeForString(CType(CategoryComboBox.SelectedValue, String))
-            ' Val reads an empty or partly typed box as its leading number; CType throws
+            ' NumberInBox reads an empty or partly typed box as 0; CType throws
             ' OverflowException outside -32768 to 32767 for Int16 fields. Each keystroke runs
             ' this.
-            .FiscalYear = CType(Val(Value1TextBox.Text), Int16)
-            .AvailableFunds = CType(Val(Value2TextBox.Text), Single)
-            .UnavailableFunds = CType(Val(Value3TextBox.Text), Single)
-            .ActualFunds = CType(Val(Value4TextBox.Text), Single)
+            .FiscalYear = CType(NumberInBox(Value1TextBox.Text), Int16)
+            .AvailableFunds = CType(NumberInBox(Value2TextBox.Text), Single)
+            .UnavailableFunds = CType(NumberInBox(Value3TextBox.Text), Single)
+            .ActualFunds = CType(NumberInBox(Value4TextBox.Text), Single)
             .ProjectName = ProjectNameTextBox.Text
             .Comments = CommentsTextBox.Text
         End With
@@ -493,9 +493,9 @@ Public Class FMIPHistoryEditView
         Logger.Debug("X---X CollectRegionDistributionData - Start")
         With distributionitem
             ' The year and number are parsed as Int16 (-32768 to 32767); the amount is a whole Integer.
-            .FiscalYear = CType(Val(Value2TextBox.Text), Int16)
-            .DistributionNumber = CType(Val(Value3TextBox.Text), Int16)
-            .DistributionAmount = CType(Val(Value4TextBox.Text), Integer)
+            .FiscalYear = CType(NumberInBox(Value2TextBox.Text), Int16)
+            .DistributionNumber = CType(NumberInBox(Value3TextBox.Text), Int16)
+            .DistributionAmount = CType(NumberInBox(Value4TextBox.Text), Integer)
             .Comments = CommentsTextBox.Text
         End With
         Logger.Debug("X---X CollectRegionDistributionData - Start")
@@ -508,10 +508,10 @@ Public Class FMIPHistoryEditView
             .ReservationCode = ForestComboBox.SelectedValue.ToString
             .ForestClass = ManagementComboBox.SelectedValue.ToString
             .FMIPSegment = GetFMIPStatusTypeForString(CType(CategoryComboBox.SelectedValue, String))
-            .StartYear = CType(Val(Value1TextBox.Text), Int16)
-            .CompletionYear = CType(Val(Value2TextBox.Text), Int16)
-            .FMIPDollars = CType(Val(Value3TextBox.Text), Single)
-            .LocalDollars = CType(Val(Value4TextBox.Text), Single)
+            .StartYear = CType(NumberInBox(Value1TextBox.Text), Int16)
+            .CompletionYear = CType(NumberInBox(Value2TextBox.Text), Int16)
+            .FMIPDollars = CType(NumberInBox(Value3TextBox.Text), Single)
+            .LocalDollars = CType(NumberInBox(Value4TextBox.Text), Single)
             .ProjectName = ProjectNameTextBox.Text
             .Comments = CommentsTextBox.Text
         End With

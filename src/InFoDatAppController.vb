@@ -317,6 +317,15 @@ Friend Module InFoDatAppController
         Return frm.Text & " - " & My.Application.Info.Title
     End Function
 
+    ''' <summary>
+    ''' The number in an edit box as IsNumeric accepts it, group separators included ("1,500" is
+    ''' 1500). A blank or partly typed box reads as 0.
+    ''' </summary>
+    Public Function NumberInBox(ByVal text As String) As Double
+        If IsNumeric(text) Then Return CDbl(text)
+        Return 0
+    End Function
+
     Public Function GetFDTSFundingSourceTitleForType(ByVal index As FDTSReportType) As String
         Dim FDTSFundingSourceTitle() As String = {
             "FD NonRecurring",

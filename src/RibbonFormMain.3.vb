@@ -330,6 +330,7 @@ Partial Public Class RibbonFormMain
         Me.RibbonToggleButtonFMIPStatus.Pressed = False
         Me.RibbonToggleButtonFMIPDistributions.Pressed = False
         Me.RibbonToggleButtonFMIPAccomplishments.Pressed = False
+        Me.RibbonToggleButtonFMIPRegionalDistributions.Pressed = False
 
         Logger.Debug("X---X ClearFMIPModePressedState - End")
     End Sub
@@ -344,7 +345,12 @@ Partial Public Class RibbonFormMain
             Case FMIPModeType.Status
                 Me.RibbonToggleButtonFMIPStatus.Pressed = True
             Case FMIPModeType.Distributions
-                Me.RibbonToggleButtonFMIPDistributions.Pressed = True
+                ' The toggle of the distributions list on screen, project or regional.
+                If Me.FMIPListPanel.Controls.OfType(Of FMIPHistoryListView).Any(Function(list) list.ViewMode = FMIPHistoryContentType.RegionDistribution) Then
+                    Me.RibbonToggleButtonFMIPRegionalDistributions.Pressed = True
+                Else
+                    Me.RibbonToggleButtonFMIPDistributions.Pressed = True
+                End If
             Case FMIPModeType.Accomplishments
                 Me.RibbonToggleButtonFMIPAccomplishments.Pressed = True
         End Select

@@ -354,10 +354,12 @@ Public Class StateMainFormForestDevelopment
     End Sub
 
     ''' <summary>
-    ''' Closing drops only the edit view; the list and the mode stay as they were.
+    ''' Closing drops the edit view and rebuilds the list as a save does, so edits that were not
+    ''' saved leave the list.
     ''' </summary>
     Private Sub FDEditView_ViewClosed(sender As Object, e As EventArgs) Handles FDEditView.ViewClosed
         Logger.Debug("X---X FDEditView_ViewClosed - Start")
+        FDEditView_ActionItemSaved(sender, e)
         Me.FDEditView = Nothing
 
         Me.UpdateMainFormUI()

@@ -575,7 +575,9 @@ Public Class StateMainFormForestManagement
 
     Private Sub FMIPHistoryEditView_ViewClosed(sender As Object, e As EventArgs) Handles FMIPHistoryEditView.ViewClosed
         Logger.Debug("X---X FMIPHistoryEditView_ViewClosed - Start")
-        ' Clearing the WithEvents field detaches its handlers and lets a new edit or add start.
+        ' The list is rebuilt as after a save, so edits that were not saved leave it. Clearing the
+        ' WithEvents field detaches its handlers and lets a new edit or add start.
+        FMIPHistoryEditView_HistoryItemSaved(sender, e)
         FMIPHistoryEditView = Nothing
         UpdateMainFormUI()
         Logger.Debug("X---X FMIPHistoryEditView_ViewClosed - End")

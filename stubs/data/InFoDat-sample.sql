@@ -2,13 +2,13 @@
 -- Stone Creek (EV02) has no catalog row for 2015, for the "add a new record" job.
 
 INSERT INTO Regions(RegionID, RegionCode, RegionName, AreaName) VALUES
- ('b0a1c2d3-0000-4000-8000-000000000001', 'NW', 'Northwest Region', 'Northwest'),
- ('b0a1c2d3-0000-4000-8000-000000000002', 'SW', 'Southwest Region', 'Southwest');
+ ('b0a1c2d3-0000-4000-8000-000000000001', 'NW', 'Northwest', 'Northwest'),
+ ('b0a1c2d3-0000-4000-8000-000000000002', 'SW', 'Southwest', 'Southwest');
 
 INSERT INTO Agencies(AgencyID, RegionID, AgencyCode, AgencyName) VALUES
- ('b0a1c2d3-0001-4000-8000-000000000001', 'b0a1c2d3-0000-4000-8000-000000000001', 'CRA', 'Cedar River Agency'),
- ('b0a1c2d3-0001-4000-8000-000000000002', 'b0a1c2d3-0000-4000-8000-000000000001', 'EVA', 'Elk Valley Agency'),
- ('b0a1c2d3-0001-4000-8000-000000000003', 'b0a1c2d3-0000-4000-8000-000000000002', 'RRA', 'Red Rock Agency');
+ ('b0a1c2d3-0001-4000-8000-000000000001', 'b0a1c2d3-0000-4000-8000-000000000001', 'CRA', 'Cedar River'),
+ ('b0a1c2d3-0001-4000-8000-000000000002', 'b0a1c2d3-0000-4000-8000-000000000001', 'EVA', 'Elk Valley'),
+ ('b0a1c2d3-0001-4000-8000-000000000003', 'b0a1c2d3-0000-4000-8000-000000000002', 'RRA', 'Red Rock');
 
 INSERT INTO ReservationProgramInfo(ProgramType, ProgramTypeDescription) VALUES ('A', 'Full forestry program'), ('B', 'Limited forestry program');
 

@@ -1,5 +1,6 @@
 #!/bin/sh
-# Makes the two database files the program opens (SQLite files standing for its Access files), replacing old ones:
+# Makes the two database files the program opens (SQLite files standing for its Access files) where they are
+# not there yet; existing files, with what the program saved in them, are kept:
 #   <dir>/InFoDat.mdb         data store: src/Data/InFoDat.sql + InFoDat-sample.sql
 #   <dir>/InFoDatUsers.bofrp  user file:  src/Data/InFoDatUsers.sql + InFoDatUsers-sample.sql
 # Usage: make-data.sh <dir>
@@ -9,7 +10,8 @@ here=$(cd "$(dirname "$0")" && pwd)
 schema="$here/../../src/Data"
 mkdir -p "$1"
 make() {
-  rm -f "$1" "$1.tmp"
+  [ ! -e "$1" ] || return 0
+  rm -f "$1.tmp"
   cat "$2" "$3" | sqlite3 -bail "$1.tmp"
   mv "$1.tmp" "$1"
 }

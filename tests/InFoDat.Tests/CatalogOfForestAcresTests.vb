@@ -9,7 +9,7 @@ Public Class CatalogOfForestAcresTests
         Using tab As New CFATab()
             tab.Choose("Cedar River")
             Assert.Equal("Cedar River (CR01)", tab.Main.CFAEntryPanel.Text)
-            Assert.Equal({"CRA", "Cedar River Agency", "Cedar River Reservation", "2015"},
+            Assert.Equal({"CRA", "Cedar River", "Cedar River Reservation", "2015"},
                          {"LabelAgencyCodeText", "LabelAgencyName", "LabelReservationName", "LabelPlanningYearText"}.Select(Function(n) tab.Find(n).Text))
             Assert.Equal("94,500.00", tab.Box("ReservationAcres").Text)
             Assert.Equal("42,000.00", tab.Box("UNRVAccsTimbComm").Text)
@@ -40,6 +40,18 @@ Public Class CatalogOfForestAcresTests
             Assert.Equal({53000.0, 10500.0}, tab.Row("CR01", 2014, "TimberedAcres", "WoodlandAcres"))
             tab.Choose("Cedar River")
             Assert.Equal("46,000.00", tab.Box("UNRVAccsTimb").Text)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub LetterInABoxIsRefusedAndTheLeftBoxSavesAsZero()
+        Using tab As New CFATab()
+            tab.Choose("Cedar River")
+            tab.Enter("ForestAcres", "x")
+            Assert.Contains("Entry must be numeric.", tab.Messages)
+            Assert.Equal("0.00", tab.Box("ForestAcres").Text)
+            tab.Click("OKButton")
+            Assert.Equal({0.0}, tab.Row("CR01", 2015, "ForestAcres"))
         End Using
     End Sub
 
@@ -76,7 +88,7 @@ Public Class CatalogOfForestAcresTests
     <InlineData("CFA03RegionListing", "RR01|93,500", "\| TRUST RESERVATIONS TOTALS +\|\n\| +126,400 \| +84,400 \| +42,000 \| +UNRV \| 77,500 \|", "\| +154,550 \| 104,550 \| +50,000 \| +UNRV \| 96,500 \|")>
     <InlineData("CFA04RegionSummary", "RR01|93,500", "\| TRUST RESERVATIONS TOTALS +\|\n\| +\| +\| +126,400 \| +84,400 \| +73,900 \| +10,500 \|", "\| +\| +\| +154,550 \| 104,550 \| +85,050 \| +19,500 \| +66,000 \| +11,000 \|")>
     <InlineData("CFA05NationalListing", "93,500", "\| TRUST RESERVATIONS TOTALS +\|\n\| +216,300 \| 124,300 \| +92,000 \|", "\| +244,450 \| 144,450 \| +100,000 \|")>
-    <InlineData("CFA06NationalSummary", "93,500", "\| TRUST RESERVATIONS +\|\n\| Northwest Region +\|\n\| +126,400 \|[^\n]*\n(.*\n){3}\| Southwest Region +\|\n\| +89,900 \|", "\| +244,450 \| 144,450 \| +100,000 \|")>
+    <InlineData("CFA06NationalSummary", "93,500", "\| TRUST RESERVATIONS +\|\n\| Northwest +\|\n\| +126,400 \|[^\n]*\n(.*\n){3}\| Southwest +\|\n\| +89,900 \|", "\| +244,450 \| 144,450 \| +100,000 \|")>
     Public Sub ReportListsTheYearsRowsGroupedAndTotalled(report As String, absent As String, group As String, total As String)
         Dim text As String = ReportText(report)
         Assert.DoesNotMatch(absent, text)

@@ -16,7 +16,7 @@ Public Class DataLayerTests
 
         ' A reader declared IDataReader reaches Child_Fetch(IDataReader), and each item Child_Fetch(SafeDataReader).
         Dim reader As IDataReader = factory.CreateDataProvider(Of IRegionData)(ConnectionStringFor(store)).FetchInfoList()
-        Assert.Equal({"Northwest Region", "Southwest Region"}, RegionList.GetAllRegionsList(CObj(reader)).Select(Function(r) r.Name))
+        Assert.Equal({"Northwest", "Southwest"}, RegionList.GetAllRegionsList(CObj(reader)).Select(Function(r) r.Name))
     End Sub
 
     <Fact>

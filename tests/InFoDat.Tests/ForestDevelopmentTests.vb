@@ -73,9 +73,9 @@ Public Class ForestDevelopmentTests
     <InlineData("FD01RegionAccomplishments", "Elk Valley Reservation TOTALS[^\n]*\n\| +\| +\$8,000\.0 \| +60 \|", "\| +\| +\$28,000\.0 \| +210 \|")>
     <InlineData("FD02RegionInventory", "\(EV01\)[^\n]*\n\| +400 \| +300 \| +60 \|", "\| +1,600 \| +1,100 \| +210 \|")>
     <InlineData("FD03RegionRequests", "Blue Lake Reservation TOTALS[^\n]*\n\| +\| +\$9,000 \| +\$5,000 \|", "\| +\| +\$34,000 \| +\$17,000 \|")>
-    <InlineData("FD04NationalAccomplishments", "\n\| Northwest Region +\| +2 \| +\$28,000 \|", "\| +\| +2 \| +\$28,000 \| +210 \|")>
-    <InlineData("FD05NationalInventory", "\n\| Northwest Region +\| +2 \| +1,600 \| 1,100 \|", "\| +\| +2 \| +1,600 \| 1,100 \|")>
-    <InlineData("FD06NationalRequests", "\n\| Northwest Region +\| +\$34,000 \| +\$17,000 \|", "\| +\| +\$34,000 \| +\$17,000 \|")>
+    <InlineData("FD04NationalAccomplishments", "\n\| Northwest +\| +2 \| +\$28,000 \|", "\| +\| +2 \| +\$28,000 \| +210 \|")>
+    <InlineData("FD05NationalInventory", "\n\| Northwest +\| +2 \| +1,600 \| 1,100 \|", "\| +\| +2 \| +1,600 \| 1,100 \|")>
+    <InlineData("FD06NationalRequests", "\n\| Northwest +\| +\$34,000 \| +\$17,000 \|", "\| +\| +\$34,000 \| +\$17,000 \|")>
     Public Sub ReportListsTheSampleRowsGroupedAndTotalled(report As String, group As String, total As String)
         Dim text As String = ReportText(report)
         Assert.Matches(group, text)

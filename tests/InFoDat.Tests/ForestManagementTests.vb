@@ -74,6 +74,39 @@ Public Class ForestManagementTests
     End Sub
 
     <Fact>
+    Public Sub DeclinedSaveLeavesTheStoredValuesAndAGroupedNumberIsStoredWhole()
+        Using tab As New FmipTab()
+            tab.Press(New SelectFMIPModeCommand(tab.State, FMIPModeType.Distributions))
+            Dim edit As Control = tab.Open(New FMIPHistoryEditCommand(tab.State), "Elk Valley")
+            Find(Of TextBox)(edit, "Value2TextBox").Text = "1"
+            Find(Of Button)(edit, "CancelEntryButton").PerformClick()
+            Assert.Contains("Data Changed but not saved. Do you want to save?", tab.Messages)
+            edit = tab.Open(New FMIPHistoryEditCommand(tab.State), "Elk Valley")
+            Assert.Equal("8000", Find(Of TextBox)(edit, "Value2TextBox").Text)
+            Find(Of TextBox)(edit, "Value2TextBox").Text = "1,500"
+            tab.OK(edit)
+            Assert.Equal("Elk Valley Woodland Forest Management Plan 2015 $1,500", tab.Rows(1, 5).Last())
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub RefusedSwitchPressesTheToggleOfTheRegionalListAgain()
+        Using tab As New FmipTab()
+            Dim toggle As Func(Of String, RibbonToggleButton) = Function(name) CType(StartedApp.Part(tab.Form, "RibbonToggleButtonFMIP" & name), RibbonToggleButton)
+            toggle("RegionalDistributions").Pressed = True
+            tab.Form.ClearFMIPModePressedState()
+            Assert.False(toggle("RegionalDistributions").Pressed)
+            ' What a switch refused for unsaved edits does.
+            tab.Form.SelectFMIPMode(FMIPModeType.Distributions)
+            Assert.True(toggle("RegionalDistributions").Pressed)
+            Assert.False(toggle("Distributions").Pressed)
+            Assert.Equal({"NW", "NW"}, tab.Rows(1, 1))
+            Assert.Null(tab.Open(New FMIPHistoryAddCommand(tab.State)))
+            Assert.Contains("Sorry but that was the incorrect unlock key.", tab.Messages)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub RegionalDistributionsSwitchWithProjectOnesAndAreKeptBehindTheKey()
         Using tab As New FmipTab()
             tab.Press(New SelectFMIPModeCommand(tab.State, FMIPModeType.Distributions))
@@ -89,7 +122,7 @@ Public Class ForestManagementTests
             Assert.Equal({"Cedar River", "Cedar River", "Elk Valley"}, tab.Rows(1, 1))
             tab.Press(New SelectFMIPModeRegionalCommand(tab.State, FMIPModeType.Distributions))
             Assert.Equal({"NW 2015 1 $60,000 First, revised", "NW 2015 3 $40,000 "}, tab.Rows(1, 5))
-            Assert.Matches("\| +2015 \| +3 \| +[0-9/]+ \| +\$40,000 \|[^\n]*\n\| Northwest Region TOTALS +\| +\$100,000 \|", tab.Report("National Distributions Listing"))
+            Assert.Matches("\| +2015 \| +3 \| +[0-9/]+ \| +\$40,000 \|[^\n]*\n\| Northwest TOTALS +\| +\$100,000 \|", tab.Report("National Distributions Listing"))
         End Using
     End Sub
 
@@ -143,12 +176,12 @@ Public Class ForestManagementTests
     <Theory>
     <InlineData("Project Volume Status", "Cedar River Reservation \| +54,000 \| +42,000 \| +1,250\.50 \| +30\.20 \|")>
     <InlineData("Project Plan Status", "\| Elk Valley +\| +2008-2018 +\| +20,150 \| +T +\|")>
-    <InlineData("Project Requests Status", "\| Cedar River +\| 2016 \| +T \| +\$5,000 \| +\$2,000 \|")>
+    <InlineData("Project Requests Status", " Northwest Region\n[\s\S]*\| Cedar River Agency +\|\n[\s\S]*\| Cedar River +\| 2016 \| +T \| +\$5,000 \| +\$2,000 \|")>
     <InlineData("Project Distributions Listing", "Woodland management plan +\| +\$8,000 \| +\$0 \| +\$6,000 \| Draft stage")>
     <InlineData("Project Accomplishments Listing", "Inventory plots remeasured +\| +2,014 \| +2,015 \| +\$9,500 \| +\$1,200 \| Completed")>
-    <InlineData("National Distributions Listing", "\| Southwest Region TOTALS +\| +\$30,000 \|")>
+    <InlineData("National Distributions Listing", "\| Southwest TOTALS +\| +\$30,000 \|")>
     <InlineData("Forestry Status Report to Congress Detail", "\| Red Rock Reservation +\| +2011 \|")>
-    <InlineData("Forestry Status Report to Congress Summary", "\| Northwest Region +\| +6,030 \| +210 \| +1,470 \|")>
+    <InlineData("Forestry Status Report to Congress Summary", "\| Northwest +\| +2,012 \| +210 \| +1,470 \|")>
     Public Sub ReportOpensThePreviewWithTheSampleRows(report As String, row As String)
         Using tab As New FmipTab()
             Assert.Matches(row, tab.Report(report))

@@ -15,8 +15,8 @@ Public Class ReportTests
     Public Sub NationalReportTotalsEachRegionGroup()
         Dim lines As String() = Build("FMIP06RegionDistributions")
         Assert.Matches("2015 \| +2 \| +3/16/2015 \| +\$25,000 \| Second distribution", LineWith(lines, "Second distribution"))
-        Assert.Matches("\$85,000", LineWith(lines, "Northwest Region TOTALS"))
-        Assert.Matches("\$30,000", LineWith(lines, "Southwest Region TOTALS"))
+        Assert.Matches("\$85,000", LineWith(lines, "Northwest TOTALS"))
+        Assert.Matches("\$30,000", LineWith(lines, "Southwest TOTALS"))
         Assert.Matches("\$115,000", LineWith(lines, "REPORT TOTALS"))
     End Sub
 
@@ -26,7 +26,7 @@ Public Class ReportTests
         Assert.DoesNotContain("#Error", String.Join(vbLf, lines))
         ' Cedar River 2016: Remote sensing 5,000/2,000, mapping empty, field inventory 12,000/4,000.
         Assert.Matches("Cedar River +\| 2016 \| +T \| +\$5,000 \| +\$2,000 \| +\$0 \| +\$0 \| +\$12,000 \| +\$4,000 \|", LineWith(lines, "| 2016 |", "Cedar River"))
-        Assert.Matches("^\| +\| +\| +\| +\$10,500 \| +\$4,500 \| +\$0 \| +\$0 \| +\$15,000 \| +\$5,500 \|", LineAfter(lines, "Cedar River Agency TOTALS"))
+        Assert.Matches("^\| +\| +\| +\| +\$10,500 \| +\$4,500 \| +\$0 \| +\$0 \| +\$15,000 \| +\$5,500 \|", LineAfter(lines, "Cedar River TOTALS"))
     End Sub
 
     Private Shared Function Build(report As String) As String()

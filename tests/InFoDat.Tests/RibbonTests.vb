@@ -12,7 +12,7 @@ Public Class RibbonTests
             app.ChooseRegion()
             app.SelectTab(Of StateMainFormForestDevelopment)()
             app.Click("RibbonToggleButtonFDInventory")
-            Assert.Equal("Northwest Region Forest Development Inventory", app.Main.FDActionsListPanel.Text)
+            Assert.Equal("Northwest Forest Development Inventory", app.Main.FDActionsListPanel.Text)
             Assert.Equal(FDTSModeType.Inventory, app.Main.FDActionsListPanel.Controls.OfType(Of FDActionListView)().Single().ReportMode)
         End Using
     End Sub

@@ -118,7 +118,7 @@ Public Class StartupTests
             app.Click("RibbonButtonAppMenuChooseDatasource")
             Assert.Equal(3, app.Shown.Count)
             Assert.Equal("Other.mdb", app.Main.MainStatusDataSourceName)
-            Assert.Equal({"Eastern Region", "Northwest Region"}, CType(app.Main.AppState.RegionSelectionList, RegionList).Select(Function(r) r.Name))
+            Assert.Equal({"Eastern Region", "Northwest"}, CType(app.Main.AppState.RegionSelectionList, RegionList).Select(Function(r) r.Name))
             Assert.Equal(other, InFoDat.My.MySettings.Default.InFoDatDataStoreFile)
         End Using
     End Sub
@@ -128,7 +128,7 @@ Public Class StartupTests
         Using app As New StartedApp()
             app.LogOn("jdoe", "forest2015")
             app.ChooseRegion()
-            Assert.Equal("Region: Northwest Region", app.Main.SelectedRegionStatusBarLabelText)
+            Assert.Equal("Region: Northwest", app.Main.SelectedRegionStatusBarLabelText)
             For Each combo As RibbonComboBox In {app.Main.CFAReservationSelector, app.Main.FMIPReservationSelector}
                 Assert.Equal({"Blue Lake", "Cedar River", "Elk Valley", "Stone Creek"}, combo.Items.Cast(Of RibbonItem)().Select(Function(i) i.Text))
             Next
@@ -183,6 +183,41 @@ Public Class StartupTests
                           "Copyright © Branch of Forest Resources Planning 2015", "True"}, shown)
         End Using
     End Sub
+
+    <Fact>
+    Public Sub AboutListsTheModulesCopiesItsInformationAndStartsSystemInformation()
+        Using app As New StartedApp()
+            Dim modules As String() = Nothing
+            app.Answers.Enqueue(Sub(dialog)
+                                    Dim about As AboutBox = CType(dialog, AboutBox)
+                                    modules = about.ModuleListView.Items.Cast(Of ListViewItem)().Select(Function(i) i.Text & " " & i.SubItems(1).Text).ToArray()
+                                    about.CopyInfoButton.PerformClick()
+                                    about.SystemInfoButton.PerformClick()
+                                    about.Close()
+                                End Sub)
+            app.Click("RibbonButtonAppMenuHelpAbout")
+            Assert.Contains("InFoDat 2015.1.0.0", modules)
+            Assert.Contains(modules, Function(m) m.StartsWith("Csla "))
+            Assert.Matches("^Product: InFoDat\n(.*\n){5}Modules:\n  InFoDat 2015\.1\.0\.0\n", Clipboard.GetText())
+            ' The program goes on; the stand-in for the System Information tool is running beside it.
+            Assert.Empty(app.Messages)
+            Assert.True(app.PumpUntil(Function() StandInsRunning().Any()))
+            For Each standIn As Process In StandInsRunning()
+                standIn.Kill()
+            Next
+        End Using
+    End Sub
+
+    ''' <summary>Mono runs an .exe under its own process name, so the stand-in is found by its command line.</summary>
+    Private Shared Function StandInsRunning() As Process()
+        Return Process.GetProcesses().Where(Function(p)
+                                                Try
+                                                    Return IO.File.ReadAllText("/proc/" & p.Id & "/cmdline").Contains("MSInfo32.exe")
+                                                Catch ex As IO.IOException
+                                                    Return False
+                                                End Try
+                                            End Function).ToArray()
+    End Function
 
     <Fact>
     Public Sub HelpFromTheMenuAndTheHelpButtonSaysItIsNotAvailable()

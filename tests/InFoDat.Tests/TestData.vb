@@ -46,7 +46,7 @@ Public Module TestData
         Dim report As InFoDat.IInFoDatReport = CType(Activator.CreateInstance(GetType(InFoDat.IInFoDatReport).Assembly.GetType("InFoDat." & name)), InFoDat.IInFoDatReport)
         report.ConnectionString = ConnectionStringFor(MakeDataFiles())
         report.RegionCode = "NW"
-        report.RegionName = "Northwest Region"
+        report.RegionName = "Northwest"
         report.ReportYear = 2015
         report.BuildReport()
         Return CType(report, C1.C1Preview.C1PrintDocument).GeneratedText.Replace(vbCrLf, vbLf)

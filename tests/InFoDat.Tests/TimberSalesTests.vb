@@ -21,6 +21,36 @@ Public Class TimberSalesTests
         End Using
     End Sub
 
+    <Theory>
+    <InlineData("TS", "Elk Valley", "4200")>
+    <InlineData("FD", "Cedar River", "1200")>
+    Public Sub DeclinedSaveLeavesTheStoredValuesAndAGroupedNumberIsStoredWhole(tab As String, forest As String, stored As String)
+        Using app As New StartedApp()
+            app.LogOn("admin", "admin2015")
+            app.SetPeriod(2015)
+            app.ChooseRegion()
+            If tab = "TS" Then app.SelectTab(Of StateMainFormTimberSales)() Else app.SelectTab(Of StateMainFormForestDevelopment)() : app.Click("RibbonToggleButtonFDInventory")
+            Dim panel As Func(Of String, Control) = Function(name) CType(StartedApp.Part(app.Main, tab & name), Control)
+            Dim rows As Func(Of IEnumerable(Of ListViewItem)) = Function() panel("ActionsListPanel").Controls.Find("ListViewFDActionList", True).OfType(Of ListView)().Single().Items.Cast(Of ListViewItem)()
+            Dim edit As Func(Of TextBox) = Function()
+                                               rows().First(Function(r) r.SubItems(1).Text = forest).Selected = True
+                                               app.Click("RibbonButton" & tab & "ActionEdit")
+                                               Return panel("ActionEditPanel").Controls.Find("Value1TextBox", True).OfType(Of TextBox)().Single()
+                                           End Function
+            Dim box As TextBox = edit()
+            box.Text = "1"
+            panel("ActionEditPanel").Controls.Find("CancelEntryButton", True).OfType(Of Button)().Single().PerformClick()
+            Assert.Equal({"Data Changed but not saved. Do you want to save?"}, app.Messages)
+            box = edit()
+            Assert.Equal(stored, box.Text)
+            box.Text = "1,500"
+            panel("ActionEditPanel").Controls.Find("OKEntryButton", True).OfType(Of Button)().Single().PerformClick()
+            Application.DoEvents()
+            Assert.Equal("1500", rows().First(Function(r) r.SubItems(1).Text = forest).SubItems(2).Text)
+            Assert.Single(app.Messages)
+        End Using
+    End Sub
+
     <Fact>
     Public Sub AddInsertsAReportForTheChosenForest()
         Using list As New FDTSViews(MakeDataFiles(), FDTSModeType.TimberSales)
@@ -45,8 +75,8 @@ Public Class TimberSalesTests
     <Fact>
     Public Sub NationalSummaryTotalsEachRegion()
         Dim text As String = ReportText("TS02NationalSummary")
-        Assert.Matches("\| Northwest Region +\| +30,200 \| +\$5,830,000 \| +2,200 \|", text)
-        Assert.Matches("\| Southwest Region +\| +1,400 \| +\$150,000 \| +250 \|", text)
+        Assert.Matches("\| Northwest +\| +30,200 \| +\$5,830,000 \| +2,200 \|", text)
+        Assert.Matches("\| Southwest +\| +1,400 \| +\$150,000 \| +250 \|", text)
         Assert.Matches("REPORT TOTALS[^\n]*\n\| +\| +31,600 \| +\$5,980,000 \| +2,450 \|", text)
     End Sub
 
