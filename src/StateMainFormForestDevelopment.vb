@@ -354,12 +354,12 @@ Public Class StateMainFormForestDevelopment
     End Sub
 
     ''' <summary>
-    ''' Closing drops the edit view and rebuilds the list as a save does, so edits that were not
-    ''' saved leave the list.
+    ''' Closing drops the edit view. An item still dirty holds edits that were not saved, so the
+    ''' list is rebuilt as a save does and they leave it.
     ''' </summary>
     Private Sub FDEditView_ViewClosed(sender As Object, e As EventArgs) Handles FDEditView.ViewClosed
         Logger.Debug("X---X FDEditView_ViewClosed - Start")
-        FDEditView_ActionItemSaved(sender, e)
+        If FDEditView.IsDirty Then FDEditView_ActionItemSaved(sender, e)
         Me.FDEditView = Nothing
 
         Me.UpdateMainFormUI()

@@ -575,9 +575,9 @@ Public Class StateMainFormForestManagement
 
     Private Sub FMIPHistoryEditView_ViewClosed(sender As Object, e As EventArgs) Handles FMIPHistoryEditView.ViewClosed
         Logger.Debug("X---X FMIPHistoryEditView_ViewClosed - Start")
-        ' The list is rebuilt as after a save, so edits that were not saved leave it. Clearing the
-        ' WithEvents field detaches its handlers and lets a new edit or add start.
-        FMIPHistoryEditView_HistoryItemSaved(sender, e)
+        ' A still dirty item holds edits that were not saved; the list is rebuilt as after a save.
+        ' Clearing the WithEvents field detaches its handlers and lets a new edit or add start.
+        If FMIPHistoryEditView.IsDirty Then FMIPHistoryEditView_HistoryItemSaved(sender, e)
         FMIPHistoryEditView = Nothing
         UpdateMainFormUI()
         Logger.Debug("X---X FMIPHistoryEditView_ViewClosed - End")

@@ -237,8 +237,8 @@ Public Class StateMainFormTimberSales
   Private Sub TSEditView_ViewClosed(sender As Object, e As EventArgs) Handles TSEditView.ViewClosed
     Logger.Debug("X---X TSEditView_ViewClosed - Start")
 
-    ' The list is rebuilt as after a save, so edits that were not saved leave it.
-    TSEditView_ActionItemSaved(sender, e)
+    ' A still dirty item holds edits that were not saved; the list is rebuilt as after a save.
+    If TSEditView.IsDirty Then TSEditView_ActionItemSaved(sender, e)
     TSEditView = Nothing
     UpdateMainFormUI()
 
