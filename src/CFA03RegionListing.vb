@@ -269,7 +269,7 @@ Public Class CFA03RegionListing
             .Style.GridLines.All = line1pt
             ' Padding is applied to every cell of the content table through CellStyle, not to the
             ' table as a whole.
-            .CellStyle.Padding.All = New Unit(12, UnitTypeEnum.Pica)
+            .CellStyle.Padding.All = New Unit(12, UnitTypeEnum.Point)
         End With
 
         BuildReportContentDetail(contentTable)
@@ -308,7 +308,7 @@ Public Class CFA03RegionListing
 
         ' Rows 11 to 15 have no data binding, so the report totals print once, after every trust
         ' group.
-        contentTable.RowGroups(11, 4).SplitBehavior = SplitBehaviorEnum.Avoid
+        contentTable.RowGroups(11, 5).SplitBehavior = SplitBehaviorEnum.Avoid
 
         ' The aggregates are created from trustGroup.DataBinding, so they must come after that
         ' group's data source and grouping are set above.
