@@ -311,7 +311,7 @@ Public Class CFA05NationalListing
         End With
 
         'Report Total Rows
-        contentTable.RowGroups(11, 4).SplitBehavior = SplitBehaviorEnum.SplitIfLarge
+        contentTable.RowGroups(11, 5).SplitBehavior = SplitBehaviorEnum.SplitIfLarge
 
         ' Both aggregate sets take groupTrust.DataBinding, so they must be built after its data
         ' source and grouping are set above.
@@ -691,12 +691,11 @@ Public Class CFA05NationalListing
     End Sub
 
     ''' <summary>
-    ''' This method shadows rather than overrides Dispose. It runs only when called through a
-    ''' CFA05NationalListing reference; a call through the base type or IDisposable skips the font
-    ''' disposal.
+    ''' A call through this class, the base type or IDisposable also disposes the fonts.
     ''' </summary>
-    Public Shadows Sub Dispose()
-        MyBase.Dispose()
+    Protected Overrides Sub Dispose(disposing As Boolean)
+        MyBase.Dispose(disposing)
+        If Not disposing Then Return
         If ReportHeadingFont IsNot Nothing Then ReportHeadingFont.Dispose()
         If ReportSubHeadingFont IsNot Nothing Then ReportSubHeadingFont.Dispose()
         If GroupHeadingFont IsNot Nothing Then GroupHeadingFont.Dispose()
