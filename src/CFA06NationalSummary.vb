@@ -317,7 +317,7 @@ Public Class CFA06NationalSummary
 
             ' Rows 11 onward lie outside every data-bound group, so the report totals print once,
             ' after all trust groups.
-            .RowGroups(11, 4).SplitBehavior = C1.C1Preview.SplitBehaviorEnum.SplitNewPage
+            .RowGroups(11, 5).SplitBehavior = C1.C1Preview.SplitBehaviorEnum.SplitNewPage
 
 
 
