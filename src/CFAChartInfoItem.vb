@@ -449,15 +449,15 @@ Public Class CFAChartInfoItem
         End If
 
 
-        ' The two branches format the code differently. With a name, the full code is kept
-        ' ("code-name"). Without a name, only the code from its third character on is kept.
+        ' Both branches keep the full code. With a name, the result is "code-name". Without a
+        ' name, only the code is kept.
         If Not dr.IsDBNull(dr.GetOrdinal("AgencyCode")) Then
             If Not dr.IsDBNull(dr.GetOrdinal("AgencyName")) Then
                 _Agency = String.Format("{0}-{1}", dr.GetString(dr.GetOrdinal("AgencyCode")), dr.GetString(dr.GetOrdinal("AgencyName")))
             Else
-                ' The code must be at least 2 characters long, or Substring throws
-                ' ArgumentOutOfRangeException.
-                _Agency = dr.GetString(dr.GetOrdinal("AgencyCode")).Substring(2)
+                ' With no name, the full code is used on its own, matching the
+                ' named branch.
+                _Agency = dr.GetString(dr.GetOrdinal("AgencyCode"))
             End If
         End If
 
