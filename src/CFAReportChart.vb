@@ -1207,10 +1207,10 @@ Public Class CFAReportChart
 		' PrinterSettings page numbers count across all items, and each item takes totalPages
 		' pages. A FromPage no larger than totalPages falls inside the first item, so it is used
 		' directly as the page within that item.
-		If Me.PrinterSettings.FromPage <= Me.totalPages Then
+		If Me.PrinterSettings.PrintRange = PrintRange.AllPages OrElse Me.PrinterSettings.FromPage <= Me.totalPages Then
 			Me.currentDocument = 1
-			' FromPage is used here as a page within the first item.
-			Me.currentPage = Me.PrinterSettings.FromPage
+			' Unless all pages were chosen, FromPage is used here as a page within the first item.
+			Me.currentPage = If(Me.PrinterSettings.PrintRange = PrintRange.AllPages, 1, Me.PrinterSettings.FromPage)
 		Else
 
 			If Me.totalPages > 1 Then
@@ -1263,11 +1263,11 @@ Public Class CFAReportChart
 		' item 4, page 1 gives p = 4.
 		Dim p As Integer = ((Me.currentDocument - 1) * Me.totalPages) + Me.currentPage
 		' Reaching ToPage ends the job even when more pages or items remain.
-		Dim pp As Boolean = p.Equals(Me.PrinterSettings.ToPage)
+		Dim pp As Boolean = Me.PrinterSettings.PrintRange <> PrintRange.AllPages AndAlso p.Equals(Me.PrinterSettings.ToPage)
 
 		' When p is past ToPage nothing is drawn. HasMorePages keeps its default False, so that
 		' page comes out empty and the job ends.
-		If p <= Me.PrinterSettings.ToPage Then
+		If Me.PrinterSettings.PrintRange = PrintRange.AllPages OrElse p <= Me.PrinterSettings.ToPage Then
 
 			' Drawn before the counters move, so the page shows the values loaded for the current
 			' item and page.
