@@ -231,7 +231,7 @@ Friend Module CFAReports
                 ' The first half gives one row per trust value, labelled by the IIf. The second
                 ' half adds one "ALL FORESTS" row with TrustReservation set to 0. UNION without
                 ' ALL also drops any duplicate rows.
-                fullQueryString = String.Format("{0} UNION {1}", fullQueryString, fullQueryStringSubQuery)
+                fullQueryString = String.Format("{0} UNION {1} ORDER BY TrustReservation", fullQueryString.Substring(0, fullQueryString.Length - querySortby.Length), fullQueryStringSubQuery)
 
         End Select
 
