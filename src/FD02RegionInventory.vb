@@ -385,16 +385,16 @@ Public Class FD02RegionInventory
         With Me.DataSchema.Aggregates
             ' These names must match the Aggregates! references in row 5 exactly. A mismatched
             ' name fails when the cell expression runs rather than when it is built.
-            .Add(New Aggregate("ReportTotalBeginningReforestAcres", "Fields!BeginningReforestAcresX.Value", group.DataBinding, RunningEnum.Group, AggregateFuncEnum.Sum))
-            .Add(New Aggregate("ReportTotalAccomplishedReforestAcres", "Fields!AccomplishedReforestAcresX.Value", group.DataBinding, RunningEnum.Group, AggregateFuncEnum.Sum))
-            .Add(New Aggregate("ReportTotalAdminReductionReforestAcres", "Fields!AdminReductionReforestAcresX.Value", group.DataBinding, RunningEnum.Group, AggregateFuncEnum.Sum))
-            .Add(New Aggregate("ReportTotalAccruedReforestAcres", "Fields!AccruedReforestAcresX.Value", group.DataBinding, RunningEnum.Group, AggregateFuncEnum.Sum))
-            .Add(New Aggregate("ReportTotalEndingReforestAcres", "Fields!EndingReforestAcresX.Value", group.DataBinding, RunningEnum.Group, AggregateFuncEnum.Sum))
-            .Add(New Aggregate("ReportTotalBeginningCFSIAcres", "Fields!BeginningCFSIAcresX.Value", group.DataBinding, RunningEnum.Group, AggregateFuncEnum.Sum))
-            .Add(New Aggregate("ReportTotalAccomplishedCFSIAcres", "Fields!AccomplishedCFSIAcresX.Value", group.DataBinding, RunningEnum.Group, AggregateFuncEnum.Sum))
-            .Add(New Aggregate("ReportTotalAdminReductionCFSIAcres", "Fields!AdminReductionCFSIAcresX.Value", group.DataBinding, RunningEnum.Group, AggregateFuncEnum.Sum))
-            .Add(New Aggregate("ReportTotalAccruedCFSIAcres", "Fields!AccruedCFSIAcresX.Value", group.DataBinding, RunningEnum.Group, AggregateFuncEnum.Sum))
-            .Add(New Aggregate("ReportTotalEndingCFSIAcres", "Fields!EndingCFSIAcresX.Value", group.DataBinding, RunningEnum.Group, AggregateFuncEnum.Sum))
+            .Add(New Aggregate("ReportTotalBeginningReforestAcres", "Fields!BeginningReforestAcresX.Value", group.DataBinding, RunningEnum.All, AggregateFuncEnum.Sum))
+            .Add(New Aggregate("ReportTotalAccomplishedReforestAcres", "Fields!AccomplishedReforestAcresX.Value", group.DataBinding, RunningEnum.All, AggregateFuncEnum.Sum))
+            .Add(New Aggregate("ReportTotalAdminReductionReforestAcres", "Fields!AdminReductionReforestAcresX.Value", group.DataBinding, RunningEnum.All, AggregateFuncEnum.Sum))
+            .Add(New Aggregate("ReportTotalAccruedReforestAcres", "Fields!AccruedReforestAcresX.Value", group.DataBinding, RunningEnum.All, AggregateFuncEnum.Sum))
+            .Add(New Aggregate("ReportTotalEndingReforestAcres", "Fields!EndingReforestAcresX.Value", group.DataBinding, RunningEnum.All, AggregateFuncEnum.Sum))
+            .Add(New Aggregate("ReportTotalBeginningCFSIAcres", "Fields!BeginningCFSIAcresX.Value", group.DataBinding, RunningEnum.All, AggregateFuncEnum.Sum))
+            .Add(New Aggregate("ReportTotalAccomplishedCFSIAcres", "Fields!AccomplishedCFSIAcresX.Value", group.DataBinding, RunningEnum.All, AggregateFuncEnum.Sum))
+            .Add(New Aggregate("ReportTotalAdminReductionCFSIAcres", "Fields!AdminReductionCFSIAcresX.Value", group.DataBinding, RunningEnum.All, AggregateFuncEnum.Sum))
+            .Add(New Aggregate("ReportTotalAccruedCFSIAcres", "Fields!AccruedCFSIAcresX.Value", group.DataBinding, RunningEnum.All, AggregateFuncEnum.Sum))
+            .Add(New Aggregate("ReportTotalEndingCFSIAcres", "Fields!EndingCFSIAcresX.Value", group.DataBinding, RunningEnum.All, AggregateFuncEnum.Sum))
         End With
     End Sub
 
@@ -432,11 +432,11 @@ Public Class FD02RegionInventory
 #Region " IDisposable Implementation "
 
     ''' <summary>
-    ''' Shadows means this runs only through an FD02RegionInventory reference. A call through the
-    ''' base type or IDisposable skips the font disposal.
+    ''' A call through this class, the base type or IDisposable also disposes the fonts.
     ''' </summary>
-    Public Shadows Sub Dispose()
-        MyBase.Dispose()
+    Protected Overrides Sub Dispose(disposing As Boolean)
+        MyBase.Dispose(disposing)
+        If Not disposing Then Return
         ' The fonts are ReadOnly and created once per instance. After disposal the instance cannot
         ' build again.
         If (Me.ReportHeadingFont Is Nothing = False) Then Me.ReportHeadingFont.Dispose()
