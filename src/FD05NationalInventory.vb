@@ -216,7 +216,7 @@ Public Class FD05NationalInventory
 		reportContent.Style.GridLines.All = ReportGridThickness
 
 		' Set default content cell padding
-		reportContent.CellStyle.Padding.All = New Unit(12, UnitTypeEnum.Pica)
+		reportContent.CellStyle.Padding.All = New Unit(12, UnitTypeEnum.Point)
 
 		' Build the detail table row
 		BuildReportContentDetail(reportContent)
