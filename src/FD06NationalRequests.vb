@@ -427,12 +427,11 @@ Public Class FD06NationalRequests
     End Sub
 
     ''' <summary>
-    ''' Shadows hides the base Dispose, so this body runs only when it is called through a variable
-    ''' typed as FD06NationalRequests. It releases the five fonts after the base document is
-    ''' disposed.
+    ''' Releases the five fonts after the base document is disposed.
     ''' </summary>
-    Public Shadows Sub Dispose()
-        MyBase.Dispose()
+    Protected Overrides Sub Dispose(disposing As Boolean)
+        MyBase.Dispose(disposing)
+        If Not disposing Then Return
         If ReportHeadingFont IsNot Nothing Then ReportHeadingFont.Dispose()
         If ReportSubHeadingFont IsNot Nothing Then ReportSubHeadingFont.Dispose()
 
