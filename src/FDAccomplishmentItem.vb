@@ -628,13 +628,17 @@ Public Class FDAccomplishmentItem
         ' Passing False means CurrentDBConnection is used as the connection string itself, not
         ' looked up as a configuration name.
         DataConnectionManager = Csla.Data.ConnectionManager(Of OleDb.OleDbConnection).GetManager(CurrentDBConnection, False)
-        Using cm As OleDb.OleDbCommand = DataConnectionManager.Connection.CreateCommand
-            cm.CommandText = sql
-            ' The ID has to be added first because FDAnnualReportID is the first declared
-            ' parameter. DoInsertUpdate then adds the rest in the declared order.
-            cm.Parameters.AddWithValue("FDAnnualReportID", _Id)
-            DoInsertUpdate(cm)
-        End Using
+        Try
+            Using cm As OleDb.OleDbCommand = DataConnectionManager.Connection.CreateCommand
+                cm.CommandText = sql
+                ' The ID has to be added first because FDAnnualReportID is the first declared
+                ' parameter. DoInsertUpdate then adds the rest in the declared order.
+                cm.Parameters.AddWithValue("FDAnnualReportID", _Id)
+                DoInsertUpdate(cm)
+            End Using
+        Finally
+            DataConnectionManager.Dispose()
+        End Try
     End Sub
 
     ''' <summary>
@@ -665,13 +669,17 @@ Public Class FDAccomplishmentItem
                 "Comments = [Comments] WHERE " & _
                             "(((FD_AccomplishedProjects.FDAnnualReportID)=[FDAnnualReportID]))"
         DataConnectionManager = Csla.Data.ConnectionManager(Of OleDb.OleDbConnection).GetManager(CurrentDBConnection, False)
-        Using cm As OleDb.OleDbCommand = DataConnectionManager.Connection.CreateCommand
-            cm.CommandText = sql
-            ' As in Insert, the ID must be the first parameter so it lines up with the first
-            ' declared name.
-            cm.Parameters.AddWithValue("FDAnnualReportID", _Id)
-            DoInsertUpdate(cm)
-        End Using
+        Try
+            Using cm As OleDb.OleDbCommand = DataConnectionManager.Connection.CreateCommand
+                cm.CommandText = sql
+                ' As in Insert, the ID must be the first parameter so it lines up with the first
+                ' declared name.
+                cm.Parameters.AddWithValue("FDAnnualReportID", _Id)
+                DoInsertUpdate(cm)
+            End Using
+        Finally
+            DataConnectionManager.Dispose()
+        End Try
     End Sub
 
     ''' <summary>
@@ -717,13 +725,17 @@ Public Class FDAccomplishmentItem
             "FROM(FD_AccomplishedProjects)" & _
             "WHERE(((FD_AccomplishedProjects.FDAnnualReportID) = [FDAnnualReportID]))"
         DataConnectionManager = Csla.Data.ConnectionManager(Of OleDb.OleDbConnection).GetManager(CurrentDBConnection, False)
-        Using cm As OleDb.OleDbCommand = DataConnectionManager.Connection.CreateCommand
-            cm.CommandText = sql
-            ' This is the one parameter, matching the single PARAMETERS entry. Deleting a row that
-            ' no longer exists affects zero rows and raises no error here.
-            cm.Parameters.AddWithValue("FDAnnualReportID", _Id)
-            cm.ExecuteNonQuery()
-        End Using
+        Try
+            Using cm As OleDb.OleDbCommand = DataConnectionManager.Connection.CreateCommand
+                cm.CommandText = sql
+                ' This is the one parameter, matching the single PARAMETERS entry. Deleting a row that
+                ' no longer exists affects zero rows and raises no error here.
+                cm.Parameters.AddWithValue("FDAnnualReportID", _Id)
+                cm.ExecuteNonQuery()
+            End Using
+        Finally
+            DataConnectionManager.Dispose()
+        End Try
 
     End Sub
 #End Region
