@@ -680,6 +680,7 @@ Public Class FDActionListView
         ' False tells the CSLA manager that CurrentDBConnection is a connection string rather than
         ' a configuration name.
         DataConnectionManager = ConnectionManager(Of OleDbConnection).GetManager(CurrentDBConnection, False)
+        Using DataConnectionManager
 
         Using cmd As OleDbCommand = DataConnectionManager.Connection.CreateCommand
             cmd.CommandType = CommandType.Text
@@ -696,6 +697,7 @@ Public Class FDActionListView
                     accomplishmentsList.Add(reportitem, reportitem.ItemID.ToString)
                 Loop
             End Using
+        End Using
         End Using
 
         Logger.Debug("X---X GetFDAccomplishmentsList - End")
@@ -743,6 +745,7 @@ Public Class FDActionListView
                                        "       Regions.RegionCode=? Order By Reservations.ForestName"
 
         DataConnectionManager = ConnectionManager(Of OleDbConnection).GetManager(CurrentDBConnection, False)
+        Using DataConnectionManager
 
         Using cmd As OleDbCommand = DataConnectionManager.Connection.CreateCommand
             cmd.CommandType = CommandType.Text
@@ -759,6 +762,7 @@ Public Class FDActionListView
                     inventoryList.Add(reportitem, reportitem.ItemID.ToString)
                 Loop
             End Using
+        End Using
         End Using
 
         Logger.Debug("X---X GetFDInventoryList - End")
@@ -811,6 +815,7 @@ Public Class FDActionListView
                                        "       Regions.RegionCode=? Order By Reservations.ForestName"
 
         DataConnectionManager = ConnectionManager(Of OleDbConnection).GetManager(CurrentDBConnection, False)
+        Using DataConnectionManager
 
         Using cmd As OleDbCommand = DataConnectionManager.Connection.CreateCommand
             cmd.CommandType = CommandType.Text
@@ -825,6 +830,7 @@ Public Class FDActionListView
                     plannedprojectsList.Add(reportitem, reportitem.ItemID.ToString)
                 Loop
             End Using
+        End Using
         End Using
 
         Logger.Debug("X---X GetFDPlannedProjectsList - End")
@@ -876,6 +882,7 @@ Public Class FDActionListView
                                       "      TS_AnnualReport.FiscalYear= " & CType(fiscalYear, String)
 
         DataConnectionManager = ConnectionManager(Of OleDbConnection).GetManager(CurrentDBConnection, False)
+        Using DataConnectionManager
 
         Using cmd As OleDbCommand = DataConnectionManager.Connection.CreateCommand
             cmd.CommandType = CommandType.Text
@@ -892,6 +899,7 @@ Public Class FDActionListView
                     annualrslt.Add(reportitem, reportitem.ItemID.ToString)
                 Loop
             End Using
+        End Using
         End Using
 
         Logger.Debug("X---X GetTSAnnualReportList - End")
