@@ -235,8 +235,8 @@ Public Class FDInventoryItem
             If value Is Nothing Then value = String.Empty
             If Not Comments.Equals(value) Then
                 _Comments = value
-                _Comments.Replace("""", "")
-                _Comments.Replace("'", "")
+                _Comments = _Comments.Replace("""", "")
+                _Comments = _Comments.Replace("'", "")
                 _isDirty = True
             End If
         End Set
@@ -456,6 +456,7 @@ Public Class FDInventoryItem
             DoInsertUpdate(cm)
 
         End Using
+        DataConnectionManager.Dispose()
 
 
     End Sub
@@ -499,6 +500,7 @@ Public Class FDInventoryItem
             DoInsertUpdate(cm)
 
         End Using
+        DataConnectionManager.Dispose()
     End Sub
 
 
@@ -537,6 +539,7 @@ Public Class FDInventoryItem
             cm.ExecuteNonQuery()
 
         End Using
+        DataConnectionManager.Dispose()
 
     End Sub
 
