@@ -420,6 +420,7 @@ Public Class FDPlannedProjectsItem
         ' With False, CSLA treats CurrentDBConnection as a full connection string rather than a
         ' configuration name, so it must be set before Save runs.
         DataConnectionManager = ConnectionManager(Of OleDbConnection).GetManager(CurrentDBConnection, False)
+        Using DataConnectionManager
 
         Using cm As OleDbCommand = DataConnectionManager.Connection.CreateCommand()
 
@@ -427,6 +428,7 @@ Public Class FDPlannedProjectsItem
             cm.Parameters.AddWithValue("FDAnnualReportID", _Id)
 
             DoInsertUpdate(cm)
+        End Using
         End Using
     End Sub
 
@@ -463,6 +465,7 @@ Public Class FDPlannedProjectsItem
     "  FD_ProposedProjects.Comments = [Comments]" & _
      " WHERE (((FD_ProposedProjects.FDAnnualReportID)=[FDAnnualReportID]))"
         DataConnectionManager = ConnectionManager(Of OleDbConnection).GetManager(CurrentDBConnection, False)
+        Using DataConnectionManager
         Using cm As OleDbCommand = DataConnectionManager.Connection.CreateCommand()
             cm.CommandText = sql
             ' Only one value is added for FDAnnualReportID, though the UPDATE uses it in both SET
@@ -470,6 +473,7 @@ Public Class FDPlannedProjectsItem
             ' parameter, so the row keeps its key and is matched by it.
             cm.Parameters.AddWithValue("FDAnnualReportID", _Id)
             DoInsertUpdate(cm)
+        End Using
         End Using
     End Sub
     ''' <summary>
@@ -513,12 +517,14 @@ Public Class FDPlannedProjectsItem
 
 
         DataConnectionManager = ConnectionManager(Of OleDbConnection).GetManager(CurrentDBConnection, False)
+        Using DataConnectionManager
         Using cm As OleDbCommand = DataConnectionManager.Connection.CreateCommand()
             cm.CommandText = sql
             ' The name passed here plays no part in binding. The value goes to [FDAnnualReportID]
             ' because it is the first and only parameter added.
             cm.Parameters.AddWithValue("DistributionRecordID", _Id)
             cm.ExecuteNonQuery()
+        End Using
         End Using
     End Sub
 
