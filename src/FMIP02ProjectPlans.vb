@@ -330,18 +330,18 @@ Public Class FMIP02ProjectPlans
             .Cells(0, 0).Text = "Category [Fields!ProgramCategory.Value]"
 
             .Cols(0).Width = "1.5in"
-            ' Name, plan period and acres span two rows.
-            .Cells(1, 0).SpanRows = 2
+            ' Name, plan period and acres stay within the detail row.
+            .Cells(1, 0).SpanRows = 1
             .Cells(1, 0).Style.TextAlignHorz = AlignHorzEnum.Left
             .Cells(1, 0).Style.TextAlignVert = AlignVertEnum.Top
             .Cells(1, 0).Text = "[Fields!ForestName.Value]"
 
-            .Cells(1, 1).SpanRows = 2
+            .Cells(1, 1).SpanRows = 1
             .Cells(1, 1).Style.TextAlignHorz = AlignHorzEnum.Center
             .Cells(1, 1).Style.TextAlignVert = AlignVertEnum.Top
             .Cells(1, 1).Text = "[Fields!PlanPeriodStart.Value]-[Fields!PlanPeriodEnd.Value]"
 
-            .Cells(1, 2).SpanRows = 2
+            .Cells(1, 2).SpanRows = 1
             .Cells(1, 2).Style.TextAlignVert = AlignVertEnum.Top
             ' CInt rounds before N0 formatting, for example 12345.6 acres prints as "12,346".
             .Cells(1, 2).Text = "[CInt(Fields!ForestAcres.Value).ToString(""N0"")]"
