@@ -329,7 +329,7 @@ Public Class FMIP03ProjectRequests
             .Style.GridLines.All = contentLineStyle
             ' Padding applies to every cell of the content table, including the group heading and
             ' total rows.
-            .CellStyle.Padding.All = New Unit(12, UnitTypeEnum.Pica)
+            .CellStyle.Padding.All = New Unit(1, UnitTypeEnum.Point)
         End With
 
         BuildReportContentDetail(content)
@@ -505,24 +505,24 @@ Public Class FMIP03ProjectRequests
     ' </summary>
     Private Sub BuildReportContentReportTotalAggregates(group As TableVectorGroup)
         With DataSchema.Aggregates
-            ' No running scope is given here, so unlike the agency sums these do not restart per
-            ' agency and cover every agency in the report.
-            .Add(New Aggregate("ReportTotalAvailRem_Sen", "CInt(Left((Fields!Rem_Sen.Value), InStr((Fields!Rem_Sen.Value), ""|"") - 1))", group.DataBinding))
-            .Add(New Aggregate("ReportTotalNeedRem_Sen", "CInt(Right((Fields!Rem_Sen.Value), Len((Fields!Rem_Sen.Value)) - InStr((Fields!Rem_Sen.Value), ""|"")))", group.DataBinding))
-            .Add(New Aggregate("ReportTotalAvailFor_Map", "CInt(Left((Fields!For_Map.Value), InStr((Fields!For_Map.Value), ""|"") - 1))", group.DataBinding))
-            .Add(New Aggregate("ReportTotalNeedFor_Map", "CInt(Right((Fields!For_Map.Value), Len((Fields!For_Map.Value)) - InStr((Fields!For_Map.Value), ""|"")))", group.DataBinding))
-            .Add(New Aggregate("ReportTotalAvailFld_Inv", "CInt(Left((Fields!Fld_Inv.Value), InStr((Fields!Fld_Inv.Value), ""|"") - 1))", group.DataBinding))
-            .Add(New Aggregate("ReportTotalNeedFld_Inv", "CInt(Right((Fields!Fld_Inv.Value), Len((Fields!Fld_Inv.Value)) - InStr((Fields!Fld_Inv.Value), ""|"")))", group.DataBinding))
-            .Add(New Aggregate("ReportTotalAvailInv_Anl", "CInt(Left((Fields!Inv_Anl.Value), InStr((Fields!Inv_Anl.Value), ""|"") - 1))", group.DataBinding))
-            .Add(New Aggregate("ReportTotalNeedInv_Anl", "CInt(Right((Fields!Inv_Anl.Value), Len((Fields!Inv_Anl.Value)) - InStr((Fields!Inv_Anl.Value), ""|"")))", group.DataBinding))
-            .Add(New Aggregate("ReportTotalAvailFor_His", "CInt(Left((Fields!For_His.Value), InStr((Fields!For_His.Value), ""|"") - 1))", group.DataBinding))
-            .Add(New Aggregate("ReportTotalNeedFor_His", "CInt(Right((Fields!For_His.Value), Len((Fields!For_His.Value)) - InStr((Fields!For_His.Value), ""|"")))", group.DataBinding))
-            .Add(New Aggregate("ReportTotalAvailInt_Res", "CInt(Left((Fields!Int_Res.Value), InStr((Fields!Int_Res.Value), ""|"") - 1))", group.DataBinding))
-            .Add(New Aggregate("ReportTotalNeedInt_Res", "CInt(Right((Fields!Int_Res.Value), Len((Fields!Int_Res.Value)) - InStr((Fields!Int_Res.Value), ""|"")))", group.DataBinding))
-            .Add(New Aggregate("ReportTotalAvailEnv_Asm", "CInt(Left((Fields!Env_Asm.Value), InStr((Fields!Env_Asm.Value), ""|"") - 1))", group.DataBinding))
-            .Add(New Aggregate("ReportTotalNeedEnv_Asm", "CInt(Right((Fields!Env_Asm.Value), Len((Fields!Env_Asm.Value)) - InStr((Fields!Env_Asm.Value), ""|"")))", group.DataBinding))
-            .Add(New Aggregate("ReportTotalAvailMgt_Pln", "CInt(Left((Fields!Mgt_Pln.Value), InStr((Fields!Mgt_Pln.Value), ""|"") - 1))", group.DataBinding))
-            .Add(New Aggregate("ReportTotalNeedMgt_Pln", "CInt(Right((Fields!Mgt_Pln.Value), Len((Fields!Mgt_Pln.Value)) - InStr((Fields!Mgt_Pln.Value), ""|"")))", group.DataBinding))
+            ' RunningEnum.All keeps these sums running across agencies, so unlike the agency sums
+            ' they do not restart per agency and cover every agency in the report.
+            .Add(New Aggregate("ReportTotalAvailRem_Sen", "CInt(Left((Fields!Rem_Sen.Value), InStr((Fields!Rem_Sen.Value), ""|"") - 1))", group.DataBinding, RunningEnum.All))
+            .Add(New Aggregate("ReportTotalNeedRem_Sen", "CInt(Right((Fields!Rem_Sen.Value), Len((Fields!Rem_Sen.Value)) - InStr((Fields!Rem_Sen.Value), ""|"")))", group.DataBinding, RunningEnum.All))
+            .Add(New Aggregate("ReportTotalAvailFor_Map", "CInt(Left((Fields!For_Map.Value), InStr((Fields!For_Map.Value), ""|"") - 1))", group.DataBinding, RunningEnum.All))
+            .Add(New Aggregate("ReportTotalNeedFor_Map", "CInt(Right((Fields!For_Map.Value), Len((Fields!For_Map.Value)) - InStr((Fields!For_Map.Value), ""|"")))", group.DataBinding, RunningEnum.All))
+            .Add(New Aggregate("ReportTotalAvailFld_Inv", "CInt(Left((Fields!Fld_Inv.Value), InStr((Fields!Fld_Inv.Value), ""|"") - 1))", group.DataBinding, RunningEnum.All))
+            .Add(New Aggregate("ReportTotalNeedFld_Inv", "CInt(Right((Fields!Fld_Inv.Value), Len((Fields!Fld_Inv.Value)) - InStr((Fields!Fld_Inv.Value), ""|"")))", group.DataBinding, RunningEnum.All))
+            .Add(New Aggregate("ReportTotalAvailInv_Anl", "CInt(Left((Fields!Inv_Anl.Value), InStr((Fields!Inv_Anl.Value), ""|"") - 1))", group.DataBinding, RunningEnum.All))
+            .Add(New Aggregate("ReportTotalNeedInv_Anl", "CInt(Right((Fields!Inv_Anl.Value), Len((Fields!Inv_Anl.Value)) - InStr((Fields!Inv_Anl.Value), ""|"")))", group.DataBinding, RunningEnum.All))
+            .Add(New Aggregate("ReportTotalAvailFor_His", "CInt(Left((Fields!For_His.Value), InStr((Fields!For_His.Value), ""|"") - 1))", group.DataBinding, RunningEnum.All))
+            .Add(New Aggregate("ReportTotalNeedFor_His", "CInt(Right((Fields!For_His.Value), Len((Fields!For_His.Value)) - InStr((Fields!For_His.Value), ""|"")))", group.DataBinding, RunningEnum.All))
+            .Add(New Aggregate("ReportTotalAvailInt_Res", "CInt(Left((Fields!Int_Res.Value), InStr((Fields!Int_Res.Value), ""|"") - 1))", group.DataBinding, RunningEnum.All))
+            .Add(New Aggregate("ReportTotalNeedInt_Res", "CInt(Right((Fields!Int_Res.Value), Len((Fields!Int_Res.Value)) - InStr((Fields!Int_Res.Value), ""|"")))", group.DataBinding, RunningEnum.All))
+            .Add(New Aggregate("ReportTotalAvailEnv_Asm", "CInt(Left((Fields!Env_Asm.Value), InStr((Fields!Env_Asm.Value), ""|"") - 1))", group.DataBinding, RunningEnum.All))
+            .Add(New Aggregate("ReportTotalNeedEnv_Asm", "CInt(Right((Fields!Env_Asm.Value), Len((Fields!Env_Asm.Value)) - InStr((Fields!Env_Asm.Value), ""|"")))", group.DataBinding, RunningEnum.All))
+            .Add(New Aggregate("ReportTotalAvailMgt_Pln", "CInt(Left((Fields!Mgt_Pln.Value), InStr((Fields!Mgt_Pln.Value), ""|"") - 1))", group.DataBinding, RunningEnum.All))
+            .Add(New Aggregate("ReportTotalNeedMgt_Pln", "CInt(Right((Fields!Mgt_Pln.Value), Len((Fields!Mgt_Pln.Value)) - InStr((Fields!Mgt_Pln.Value), ""|"")))", group.DataBinding, RunningEnum.All))
         End With
 
     End Sub
