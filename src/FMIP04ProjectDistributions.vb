@@ -225,7 +225,7 @@ Public Class FMIP04ProjectDistributions
         'General table formatting
         With contentTable
             .Style.GridLines.All = border
-            .CellStyle.Padding.All = New Unit(12.0, UnitTypeEnum.Pica)
+            .CellStyle.Padding.All = New Unit(12.0, UnitTypeEnum.Point)
         End With
 
         BuildReportContentDetail(contentTable)
