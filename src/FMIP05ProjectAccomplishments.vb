@@ -445,12 +445,12 @@ Public Class FMIP05ProjectAccomplishments
             .Cells(1, 2).Text = "[Fields!ProjectName.Value]"
 
             .Cols(3).Width = "0.75in"
-            ' N0 adds group separators, so under en-US culture a year of 2015 prints as
-            ' "2,015".
-            .Cells(1, 3).Text = "[CInt(Fields!StartYear.Value).ToString(""N0"")]"
+            ' D prints plain digits without group separators, so a year of 2015 prints as
+            ' "2015".
+            .Cells(1, 3).Text = "[CInt(Fields!StartYear.Value).ToString(""D"")]"
 
             .Cols(4).Width = "0.75in"
-            .Cells(1, 4).Text = "[CInt(Fields!CompletionYear.Value).ToString(""N0"")]"
+            .Cells(1, 4).Text = "[CInt(Fields!CompletionYear.Value).ToString(""D"")]"
 
             .Cols(5).Width = "0.75in"
             ' CInt rounds half to even before C0 formats the value as whole currency, e.g.
@@ -593,8 +593,9 @@ Public Class FMIP05ProjectAccomplishments
     ''' The fonts are created per instance and referenced by the styles above, so they are
     ''' released only after the document itself is disposed.
     ''' </summary>
-    Public Overloads Sub Dispose()
-        MyBase.Dispose()
+    Protected Overrides Sub Dispose(disposing As Boolean)
+        MyBase.Dispose(disposing)
+        If Not disposing Then Return
 
         If ReportHeadingFont IsNot Nothing Then
             ReportHeadingFont.Dispose()

@@ -178,7 +178,7 @@ Public Class ForestManagementTests
     <InlineData("Project Plan Status", "\| Elk Valley +\| +2008-2018 +\| +20,150 \| +T +\|")>
     <InlineData("Project Requests Status", " Northwest Region\n[\s\S]*\| Cedar River Agency +\|\n[\s\S]*\| Cedar River +\| 2016 \| +T \| +\$5,000 \| +\$2,000 \|")>
     <InlineData("Project Distributions Listing", "Woodland management plan +\| +\$8,000 \| +\$0 \| +\$6,000 \| Draft stage")>
-    <InlineData("Project Accomplishments Listing", "Inventory plots remeasured +\| +2,014 \| +2,015 \| +\$9,500 \| +\$1,200 \| Completed")>
+    <InlineData("Project Accomplishments Listing", "Inventory plots remeasured +\| +2014 \| +2015 \| +\$9,500 \| +\$1,200 \| Completed")>
     <InlineData("National Distributions Listing", "\| Southwest TOTALS +\| +\$30,000 \|")>
     <InlineData("Forestry Status Report to Congress Detail", "\| Red Rock Reservation +\| +2011 \|")>
     <InlineData("Forestry Status Report to Congress Summary", "\| Northwest +\| +2,012 \| +210 \| +1,470 \|")>
