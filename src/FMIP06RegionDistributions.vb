@@ -224,7 +224,7 @@ Public Class FMIP06RegionDistributions
 
         With table
             .Style.GridLines.All = lineDefBlackStandard
-            .CellStyle.Padding.All = New C1.C1Preview.Unit(12, C1.C1Preview.UnitTypeEnum.Pica)
+            .CellStyle.Padding.All = New C1.C1Preview.Unit(12, C1.C1Preview.UnitTypeEnum.Point)
             'Build the groups.
             Me.BuildReportContentDetail(table)
             Me.BuildReportContentRegionTotalGroup(table)
