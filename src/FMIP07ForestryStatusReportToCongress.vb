@@ -254,7 +254,7 @@ Public Class FMIP07ForestryStatusReportToCongress
 
         With contentTable
             .Style.GridLines.All = onePointBorder
-            .CellStyle.Padding.All = New Unit(12, UnitTypeEnum.Pica)
+            .CellStyle.Padding.All = New Unit(12, UnitTypeEnum.Point)
         End With
 
         BuildReportContentDetail(contentTable)
