@@ -384,12 +384,15 @@ Public Class FMIPAccomplishmentItem
         ' False means CurrentDBConnection is used as the connection string itself, not as a name
         ' to look up. It must be set before Save reaches this point.
         Me.DataConnectionManager = ConnectionManager(Of OleDbConnection).GetManager(Me.CurrentDBConnection, False)
-
-        Using cm = DataConnectionManager.Connection.CreateCommand
-            cm.CommandText = sql
-            cm.Parameters.AddWithValue("AccomplishRecordKey", _Id)
-            DoInsertUpdate(cm)
-        End Using
+        Try
+            Using cm = DataConnectionManager.Connection.CreateCommand
+                cm.CommandText = sql
+                cm.Parameters.AddWithValue("AccomplishRecordKey", _Id)
+                DoInsertUpdate(cm)
+            End Using
+        Finally
+            DataConnectionManager.Dispose()
+        End Try
     End Sub
     ''' <summary>
     ''' The key is declared first in PARAMETERS even though the WHERE clause uses it last. It is
@@ -398,12 +401,15 @@ Public Class FMIPAccomplishmentItem
     Private Sub Update()
         Dim sql As String = "PARAMETERS AccomplishRecordKey Guid, ReservationCode Text ( 255 ), ForestClass Text ( 255 ), ProjectCategory Text ( 255 ), StartYear Short, CompletionYear Short, FMIPDollars IEEESingle, LocalDollars IEEESingle, ProjectName Text ( 255 ), Comments Text ( 255 ), FiscalYear Short; UPDATE FMIP_Accomplishments SET FMIP_Accomplishments.ReservationCode = [ReservationCode], FMIP_Accomplishments.ForestClass = [ForestClass], FMIP_Accomplishments.ProjectCategory = [ProjectCategory], FMIP_Accomplishments.StartYear = [StartYear], FMIP_Accomplishments.CompletionYear = [CompletionYear], FMIP_Accomplishments.FMIPDollars = [FMIPDollars], FMIP_Accomplishments.LocalDollars = [LocalDollars], FMIP_Accomplishments.ProjectName = [ProjectName], FMIP_Accomplishments.Comments = [Comments], FMIP_Accomplishments.FiscalYear = [FiscalYear] WHERE (((FMIP_Accomplishments.AccomplishRecordKey)=[AccomplishRecordKey]))"
         Me.DataConnectionManager = ConnectionManager(Of OleDbConnection).GetManager(Me.CurrentDBConnection, False)
-
-        Using cm = DataConnectionManager.Connection.CreateCommand
-            cm.CommandText = sql
-            cm.Parameters.AddWithValue("AccomplishRecordKey", _Id)
-            DoInsertUpdate(cm)
-        End Using
+        Try
+            Using cm = DataConnectionManager.Connection.CreateCommand
+                cm.CommandText = sql
+                cm.Parameters.AddWithValue("AccomplishRecordKey", _Id)
+                DoInsertUpdate(cm)
+            End Using
+        Finally
+            DataConnectionManager.Dispose()
+        End Try
     End Sub
 
     ''' <summary>
@@ -442,11 +448,15 @@ Public Class FMIPAccomplishmentItem
 
         ' The PARAMETERS clause declares only the key, so this single parameter is all the command
         ' needs.
-        Using cm = DataConnectionManager.Connection.CreateCommand
-            cm.CommandText = sql
-            cm.Parameters.AddWithValue("AccomplishRecordKey", _Id)
-            cm.ExecuteNonQuery()
-        End Using
+        Try
+            Using cm = DataConnectionManager.Connection.CreateCommand
+                cm.CommandText = sql
+                cm.Parameters.AddWithValue("AccomplishRecordKey", _Id)
+                cm.ExecuteNonQuery()
+            End Using
+        Finally
+            DataConnectionManager.Dispose()
+        End Try
     End Sub
 
 #End Region
