@@ -470,6 +470,7 @@ Public Class FMIPHistoryListView
         ' Passing False makes CurrentDBConnection be used as the connection string itself rather
         ' than a configuration name.
         Me.DataConnectionManager = ConnectionManager(Of OleDbConnection).GetManager(CurrentDBConnection, False)
+        Using Me.DataConnectionManager
 
         Using readCommand As OleDbCommand = Me.DataConnectionManager.Connection.CreateCommand()
             readCommand.CommandType = CommandType.Text
@@ -488,6 +489,7 @@ Public Class FMIPHistoryListView
                     newList.Add(item, item.ItemID.ToString)
                 End While
             End Using
+        End Using
         End Using
 
 
@@ -513,6 +515,7 @@ Public Class FMIPHistoryListView
 
 
         Me.DataConnectionManager = ConnectionManager(Of OleDbConnection).GetManager(CurrentDBConnection, False)
+        Using Me.DataConnectionManager
 
         Using readCommand As OleDbCommand = Me.DataConnectionManager.Connection.CreateCommand()
             readCommand.CommandType = CommandType.Text
@@ -529,6 +532,7 @@ Public Class FMIPHistoryListView
                     newList.Add(item, item.ItemID.ToString)
                 End While
             End Using
+        End Using
         End Using
 
         Logger.Debug("X---X GetRegionDistributionList - End")
@@ -561,6 +565,7 @@ Public Class FMIPHistoryListView
 " WHERE FMIP_Accomplishments.FiscalYear= " & CType(fiscalYear, String) & " AND " & _
 "        Regions.RegionCode = ? ORDER BY AccomplishRecordKey DESC"
         Me.DataConnectionManager = ConnectionManager(Of OleDbConnection).GetManager(CurrentDBConnection, False)
+        Using Me.DataConnectionManager
 
         Using readCommand As OleDbCommand = Me.DataConnectionManager.Connection.CreateCommand()
             readCommand.CommandType = CommandType.Text
@@ -579,6 +584,7 @@ Public Class FMIPHistoryListView
                     newList.Add(item, item.ItemID.ToString)
                 End While
             End Using
+        End Using
         End Using
 
         Logger.Debug("X---X GetFMIPAccomplishmentList - End")
