@@ -38,6 +38,7 @@ Public Class FMIPNeedEdit
       NeededFundsTextBox.Text = .NeededFunds.ToString
 
     End With
+    _hasChanged = False
     Logger.Debug("X---X New - End")
   End Sub
 #End Region
