@@ -127,8 +127,8 @@ Public Class FMIPProjectDistributionItem
                 If value.Length > 125 Then
                     _projectName = value.Substring(0, 125)
                 End If
-                _projectName.Replace("""", " ")
-                _projectName.Replace("'", " ")
+                _projectName = _projectName.Replace("""", " ")
+                _projectName = _projectName.Replace("'", " ")
                 _isDirty = True
             End If
         End Set
@@ -192,8 +192,8 @@ Public Class FMIPProjectDistributionItem
             ' The comparison goes through the property, which never returns Nothing.
             If Not Comments.Equals(value) Then
                 _Comments = value
-                _Comments.Replace("""", " ")
-                _Comments.Replace("'", " ")
+                _Comments = _Comments.Replace("""", " ")
+                _Comments = _Comments.Replace("'", " ")
                 _isDirty = True
             End If
         End Set
@@ -377,6 +377,7 @@ Public Class FMIPProjectDistributionItem
                         "SELECT [DistributionRecordID], [ReservationCode], [ForestClass], [FMIPCategory], [FiscalYear], [NeedAvail], [NeedUnavail], [ActualDistribution], [ProjectName], [DistributionComments] "
 
         DataConnectionManager = ConnectionManager(Of OleDbConnection).GetManager(CurrentDBConnection, False)
+        Using DataConnectionManager
         Using cm As OleDbCommand = DataConnectionManager.Connection.CreateCommand()
             ' tell the database what to do
             cm.CommandText = sql
@@ -386,6 +387,7 @@ Public Class FMIPProjectDistributionItem
             ''''''''''''''''''''''''''''''''''''''''''''''''''''''''DO UPDATE
             DoInsertUpdate(cm)
 
+        End Using
         End Using
     End Sub
 
@@ -409,6 +411,7 @@ Public Class FMIPProjectDistributionItem
                 "WHERE (((FMIP_ProjectDistributions.DistributionRecordID)=[DistributionRecordID]))"
 
         DataConnectionManager = ConnectionManager(Of OleDbConnection).GetManager(CurrentDBConnection, False)
+        Using DataConnectionManager
         Using cm As OleDbCommand = DataConnectionManager.Connection.CreateCommand()
             ' tell the database what to do
             cm.CommandText = sql
@@ -417,6 +420,7 @@ Public Class FMIPProjectDistributionItem
             cm.Parameters.AddWithValue("DistributionRecordID", _Id)
             ''''''''''''''''''''''''''''''''''''''''''''''''''''''''DO UPDATE
             DoInsertUpdate(cm)
+        End Using
         End Using
     End Sub
 
@@ -462,12 +466,14 @@ Public Class FMIPProjectDistributionItem
         Dim sql = "PARAMETERS [DistributionRecordID] Guid;DELETE(FMIP_ProjectDistributions.DistributionRecordID)FROM(FMIP_ProjectDistributions)WHERE(((FMIP_ProjectDistributions.DistributionRecordID) = [DistributionRecordID]))"
 
         DataConnectionManager = ConnectionManager(Of OleDbConnection).GetManager(CurrentDBConnection, False)
+        Using DataConnectionManager
         Using cm As OleDbCommand = DataConnectionManager.Connection.CreateCommand()
             ' tell the database what to do
             cm.CommandText = sql
             cm.Parameters.AddWithValue("DistributionRecordID", _Id)
 
             cm.ExecuteNonQuery()
+        End Using
         End Using
 
     End Sub
