@@ -93,8 +93,8 @@ Public Class FMIPRegionDistributionItem
             If value Is Nothing Then value = String.Empty
             If Not Comments.Equals(value) Then
                 _Comments = value
-                _Comments.Replace("""", " ")
-                _Comments.Replace("'", " ")
+                _Comments = _Comments.Replace("""", " ")
+                _Comments = _Comments.Replace("'", " ")
                 _isDirty = True
             End If
         End Set
@@ -233,6 +233,7 @@ Public Class FMIPRegionDistributionItem
                     "SELECT    [RegionalDistRecordID], [RegionCode], [FiscalYear], [DistributionNumber], [DistributionAmount], [DistributionComments]"
 
         DataConnectionManager = ConnectionManager(Of OleDbConnection).GetManager(CurrentDBConnection, False)
+        Using DataConnectionManager
         Using cm As OleDbCommand = DataConnectionManager.Connection.CreateCommand()
             ' tell the database what to do
             cm.CommandText = sql
@@ -242,6 +243,7 @@ Public Class FMIPRegionDistributionItem
             ''''''''''''''''''''''''''''''''''''''''''''''''''''''''DO UPDATE
             DoInsertUpdate(cm)
 
+        End Using
         End Using
     End Sub
 
@@ -261,6 +263,7 @@ Public Class FMIPRegionDistributionItem
                 "WHERE (((FMIP_RegionalDistributions.RegionalDistRecordID)=[RegionalDistRecordID]))"
 
         DataConnectionManager = ConnectionManager(Of OleDbConnection).GetManager(CurrentDBConnection, False)
+        Using DataConnectionManager
         Using cm As OleDbCommand = DataConnectionManager.Connection.CreateCommand()
             ' tell the database what to do
             cm.CommandText = sql
@@ -269,6 +272,7 @@ Public Class FMIPRegionDistributionItem
             cm.Parameters.AddWithValue("RegionalDistRecordID", _Id)
             ''''''''''''''''''''''''''''''''''''''''''''''''''''''''DO UPDATE
             DoInsertUpdate(cm)
+        End Using
         End Using
     End Sub
 
@@ -299,12 +303,14 @@ Public Class FMIPRegionDistributionItem
         Dim sql = "PARAMETERS [RegionalDistRecordID] Guid;DELETE(FMIP_RegionalDistributions.RegionalDistRecordID)FROM(FMIP_RegionalDistributions)WHERE(((FMIP_RegionalDistributions.RegionalDistRecordID) = [RegionalDistRecordID]))"
 
         DataConnectionManager = ConnectionManager(Of OleDbConnection).GetManager(CurrentDBConnection, False)
+        Using DataConnectionManager
         Using cm As OleDbCommand = DataConnectionManager.Connection.CreateCommand()
             ' tell the database what to do
             cm.CommandText = sql
             cm.Parameters.AddWithValue("RegionalDistRecordID", _Id)
 
             cm.ExecuteNonQuery()
+        End Using
         End Using
 
     End Sub
