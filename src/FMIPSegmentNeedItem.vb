@@ -288,7 +288,7 @@ Public Class FMIPSegmentNeedItem
 
         ' False makes GetManager treat CurrentDBConnection as the connection string itself rather
         ' than a configuration name.
-        DataConnectionManager = Data.ConnectionManager(Of OleDbConnection).GetManager(CurrentDBConnection, False)
+        AcquireConnectionManager()
 
         Using cm As OleDbCommand = DataConnectionManager.Connection.CreateCommand
             cm.CommandText = sqlstm
@@ -304,7 +304,7 @@ Public Class FMIPSegmentNeedItem
     Private Sub Update()
         Dim sqlstm As String = "PARAMETERS FMIPFundingNeedRecordID Guid, ReservationCode Text ( 255 ), ForestClass Text ( 255 ), FiscalYear Short, StatusCategory Text ( 255 ), StatusNeedYear Short, StatusNeedAvail IEEESingle, StatusNeedUnavail IEEESingle;UPDATE FMIP_FundingNeeds SET FMIP_FundingNeeds.ReservationCode = [ReservationCode], FMIP_FundingNeeds.ForestClass = [ForestClass], FMIP_FundingNeeds.FiscalYear = [FiscalYear], FMIP_FundingNeeds.StatusCategory = [StatusCategory], FMIP_FundingNeeds.StatusNeedYear = [StatusNeedYear], FMIP_FundingNeeds.StatusNeedAvail = [StatusNeedAvail], FMIP_FundingNeeds.StatusNeedUnavail = [StatusNeedUnavail] WHERE FMIP_FundingNeeds.FMIPFundingNeedRecordID = [FMIPFundingNeedRecordID]"
 
-        DataConnectionManager = Data.ConnectionManager(Of OleDbConnection).GetManager(CurrentDBConnection, False)
+        AcquireConnectionManager()
 
         Using cm As OleDbCommand = DataConnectionManager.Connection.CreateCommand
             cm.CommandText = sqlstm
@@ -351,7 +351,7 @@ Public Class FMIPSegmentNeedItem
     Private Sub Delete()
         Dim sqlstm As String = "PARAMETERS [FMIPFundingNeedRecordID] Guid;DELETE(FMIP_FundingNeeds.FMIPFundingNeedRecordID) FROM(FMIP_FundingNeeds)WHERE(((FMIP_FundingNeeds.FMIPFundingNeedRecordID) = [FMIPFundingNeedRecordID]))"
 
-        DataConnectionManager = Data.ConnectionManager(Of OleDbConnection).GetManager(CurrentDBConnection, False)
+        AcquireConnectionManager()
 
         Using cm As OleDbCommand = DataConnectionManager.Connection.CreateCommand
             cm.CommandText = sqlstm
@@ -363,6 +363,13 @@ Public Class FMIPSegmentNeedItem
 
     End Sub
 
+
+    Private Sub AcquireConnectionManager()
+        If DataConnectionManager IsNot Nothing Then
+            DataConnectionManager.Dispose()
+        End If
+        DataConnectionManager = Data.ConnectionManager(Of OleDbConnection).GetManager(CurrentDBConnection, False)
+    End Sub
 
     Private Function GetFMIPStatusStringForType(ByVal index As FMIPSegmentType) As String
 
