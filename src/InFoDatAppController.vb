@@ -85,8 +85,8 @@ Friend Module InFoDatAppController
             ' A backslash is appended unless the folder is a drive root. For example,
             ' "C:\Data" becomes "C:\Data\", while "C:\" already ends in one. Callers can then
             ' add a file name directly.
-            _dbDirectory = My.Computer.FileSystem.GetFileInfo(DBName).Directory.FullName
-            If Not String.Equals(_dbDirectory, My.Computer.FileSystem.GetFileInfo(DBName).Directory.Root.ToString) Then
+            _dbDirectory = My.Computer.FileSystem.GetFileInfo(DataSource).Directory.FullName
+            If Not String.Equals(_dbDirectory, My.Computer.FileSystem.GetFileInfo(DataSource).Directory.Root.ToString) Then
                 _dbDirectory += "\"
             End If
             Return _dbDirectory
@@ -275,7 +275,7 @@ Friend Module InFoDatAppController
         If My.Computer.FileSystem.FileExists(strTargetFile) Then
             My.Computer.FileSystem.DeleteFile(strTargetFile)
         End If
-        My.Computer.FileSystem.CopyFile(DBName, strTargetFile)
+        My.Computer.FileSystem.CopyFile(DataSource, strTargetFile)
     End Sub
 
     ''' <summary>
