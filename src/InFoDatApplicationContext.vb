@@ -324,13 +324,13 @@ Public Class InFoDatApplicationContext
     End Sub
 
     ''' <summary>
-    ''' Shadows rather than Overrides, so this cleanup runs only when Dispose is called through an
-    ''' InFoDatApplicationContext reference. Through ApplicationContext or IDisposable, only the
-    ''' base Dispose runs.
+    ''' The cleanup runs whether Dispose is called through an InFoDatApplicationContext,
+    ''' ApplicationContext or IDisposable reference.
     ''' </summary>
-    Public Shadows Sub Dispose()
+    Protected Overrides Sub Dispose(disposing As Boolean)
         ' The base Dispose also disposes the assigned main form.
-        MyBase.Dispose()
+        MyBase.Dispose(disposing)
+        If Not disposing Then Return
         Logger.Debug(String.Format("X---X {0} - Start", System.Reflection.MethodBase.GetCurrentMethod().Name))
 
         If ContextSplash IsNot Nothing Then
