@@ -108,7 +108,7 @@ Public Class InFoDatUser
 
       Using Command As OleDbCommand = Connection.CreateCommand
         Command.CommandType = CommandType.Text
-        Command.CommandText = "SELECT UserName, FullName, Password FROM Users WHERE UserName=?"
+        Command.CommandText = "SELECT UserName, FullName, [Password] FROM InFoDatUsers WHERE UserName=?"
         Command.Parameters.AddWithValue("UserName", userName)
 
         Using DataReader As OleDbDataReader = Command.ExecuteReader
