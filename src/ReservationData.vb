@@ -7,8 +7,6 @@ Public Class ReservationData
     Inherits DataProvider
     Implements IReservationData
 
-    Private DataConnectionManager As ConnectionManager(Of OleDbConnection)
-
 #Region " Public Construction "
 
     Public Sub New()
@@ -49,13 +47,19 @@ Public Class ReservationData
 
         Dim dr As IDataReader
 
-        DataConnectionManager = ConnectionManager(Of OleDbConnection).GetManager(ConnectionString, False)
-        Using cmd As OleDbCommand = DataConnectionManager.Connection.CreateCommand()
-            cmd.CommandType = CommandType.Text
-            cmd.CommandText = selectQuery.ToString()
-            cmd.Parameters.AddWithValue("@RegionCode", If(regionCode, String.Empty))
-            dr = cmd.ExecuteReader()
-        End Using
+        Dim cn As New OleDbConnection(ConnectionString)
+        Try
+            cn.Open()
+            Using cmd As OleDbCommand = cn.CreateCommand()
+                cmd.CommandType = CommandType.Text
+                cmd.CommandText = selectQuery.ToString()
+                cmd.Parameters.AddWithValue("@RegionCode", If(regionCode, String.Empty))
+                dr = cmd.ExecuteReader(CommandBehavior.CloseConnection)
+            End Using
+        Catch
+            cn.Dispose()
+            Throw
+        End Try
 
         Return dr
     End Function
