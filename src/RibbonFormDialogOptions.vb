@@ -150,9 +150,18 @@ Public Class RibbonFormDialogOptions
 
         Logger.Debug("X---X ClearPanels - Start")
 
+        Dim buttons As New List(Of Control)
+        For Each button As Control In Me.PanelSelector.Controls
+            If TypeOf button Is C1Button Then buttons.Add(button)
+        Next
+
         ' Clear detaches controls without disposing them, so the caller's panels stay usable.
         Me.PanelSelector.Controls.Clear()
         Me.PanelContent.Controls.Clear()
+
+        For Each button As Control In buttons
+            button.Dispose()
+        Next
 
         Logger.Debug("X---X ClearPanels - End")
 
@@ -175,8 +184,8 @@ Public Class RibbonFormDialogOptions
     Private Sub FormApplicationOptions_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
         Logger.Debug("X---X FormApplicationOptions_FormClosed - Start")
 
-        ClearPanels()
         ClearSelectionButtonHandlers()
+        ClearPanels()
 
         Logger.Debug("X---X FormApplicationOptions_FormClosed - End")
     End Sub
