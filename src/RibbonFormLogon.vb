@@ -44,13 +44,16 @@ Public Class RibbonFormLogon
     Private Sub C1ButtonLogon_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles C1ButtonLogon.Click
         FormUserName = C1TextBoxLogonUserName.Text
         FormPassword = C1TextBoxLogonPassword.Text
+        If C1CheckBoxChangePassword.Checked Then
+            C1TextBoxRetypePassword_Leave(sender, e)
+        End If
     End Sub
     Private Sub C1CheckBoxChangePassword_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles C1CheckBoxChangePassword.CheckedChanged
         SetChangePasswordDisplay()
     End Sub
     ''' <summary>
-    ''' NewPassword is set only here, when focus leaves the retype box, so it stays Nothing until
-    ''' the user has left that box.
+    ''' NewPassword is set here, when focus leaves the retype box and again on OK while changing
+    ''' the password, so it stays Nothing until one of these happens.
     ''' </summary>
     Private Sub C1TextBoxRetypePassword_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles C1TextBoxRetypePassword.Leave
         FormNewPassword = C1TextBoxNewPassword.Text
