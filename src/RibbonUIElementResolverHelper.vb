@@ -87,6 +87,13 @@ Public Class RibbonUIElementResolverHelper
               child = DirectCast(parent, RibbonGallery).Items(index - 1000)
             End If
           End If
+        Else
+          ' Other drop-downs use only Items, with no offset, mirroring IndexOf.
+          If index <> -1 Then
+            child = DirectCast(parent, RibbonDropDownBase).Items(index)
+          Else
+            child = DirectCast(parent, RibbonDropDownBase).Items(name)
+          End If
         End If
 
       ElseIf TypeOf parent Is RibbonItemContainer Then
