@@ -138,6 +138,7 @@ Public MustInherit Class StateMainForm
 
         ' Subscribe to the LongOperation event.
         AddHandler CType(report, C1PrintDocument).LongOperation, AddressOf ProcessReportProgress
+        Try
 
         ' Do events so that Progress Bar moves before CPU-expensive operation (not necessary if BuildReport is run on a separate thread)
         Application.DoEvents()
@@ -149,6 +150,7 @@ Public MustInherit Class StateMainForm
         report.ReportYear = CShort(StateForm.AppState.SelectedFiscalYear)
         report.BuildReport()
 
+        Finally
         ' Remove LongOperation event handler
         RemoveHandler CType(report, C1PrintDocument).LongOperation, AddressOf ProcessReportProgress
 
@@ -159,6 +161,7 @@ Public MustInherit Class StateMainForm
 
         ' Restore default cursor
         Cursor.Current = cr
+        End Try
 
         ' Present the PrintPreview at the end, inside a using so Dispose() is called correctly upon exit.
         Using dlg As New C1PrintPreviewDialog
