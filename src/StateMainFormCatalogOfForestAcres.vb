@@ -105,7 +105,9 @@ Public Class StateMainFormCatalogOfForestAcres
         MyBase.MarkReservationUnSelected()
         ' Assigning the WithEvents field also unhooks ViewClosed from the old view.
         ' UpdateMainFormUI then finds no view and empties the entry panel.
+        Dim closedView As CatalogOfForestAcresEdit = Me.CFAEditView
         Me.CFAEditView = Nothing
+        If closedView IsNot Nothing Then closedView.Dispose()
         Me.StateForm.CFAReservationSelector.SelectedItem = Nothing
 
         Logger.Debug("X---X MarkReservationUnSelected - End")
@@ -117,11 +119,13 @@ Public Class StateMainFormCatalogOfForestAcres
         ' the same reservation reloads its data. A view with unsaved changes is kept, and only the
         ' warning is shown.
         If Me.CFAEditView Is Nothing OrElse Not Me.CFAEditView.IsDirty Then
+            Dim previousView As CatalogOfForestAcresEdit = Me.CFAEditView
             Me.CFAEditView = New CatalogOfForestAcresEdit() With {
                     .CurrentDBConnection = Me.StateForm.ApplicationContext.DataStore.ConnectionString,
                     .CurrentPlanYear = Me.StateForm.AppState.SelectedFiscalYear,
                     .ReservationCode = Me.SelectedReservation.ReservationCode
                 }
+            If previousView IsNot Nothing Then previousView.Dispose()
             Logger.Info(String.Format("Editing CFA data for {0}", Me.SelectedReservation.ForestName))
         Else
             Me.ShowExistingMessageFor(Me.CurrentEntryTypeName)
