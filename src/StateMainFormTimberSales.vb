@@ -58,6 +58,7 @@ Public Class StateMainFormTimberSales
   Public Overrides Sub LoadReservationListData(listOfReservations As ReservationList)
     Logger.Debug("X---X LoadReservationListData - Start")
 
+    If TSListView IsNot Nothing Then TSListView.Dispose()
     TSListView = New FDActionListView() With {
         .CurrentDBConnection = StateForm.ApplicationContext.DataStore.ConnectionString,
         .CurrentPlanYear = CShort(StateForm.AppState.SelectedFiscalYear),
@@ -138,6 +139,7 @@ Public Class StateMainFormTimberSales
           tmpTSItem.Remove()
           tmpTSItem.Save()
 
+          If TSListView IsNot Nothing Then TSListView.Dispose()
           TSListView = New FDActionListView() With {
             .CurrentDBConnection = StateForm.ApplicationContext.DataStore.ConnectionString,
             .CurrentPlanYear = CShort(StateForm.AppState.SelectedFiscalYear),
@@ -224,6 +226,7 @@ Public Class StateMainFormTimberSales
   Private Sub TSEditView_ActionItemSaved(sender As Object, e As EventArgs) Handles TSEditView.ActionItemSaved
     Logger.Debug("X---X TSEditView_ActionItemSaved - Start")
 
+    If TSListView IsNot Nothing Then TSListView.Dispose()
     TSListView = New FDActionListView() With {
       .CurrentDBConnection = StateForm.ApplicationContext.DataStore.ConnectionString,
       .CurrentPlanYear = CShort(StateForm.AppState.SelectedFiscalYear),
@@ -239,8 +242,10 @@ Public Class StateMainFormTimberSales
 
     ' A still dirty item holds edits that were not saved; the list is rebuilt as after a save.
     If TSEditView.IsDirty Then TSEditView_ActionItemSaved(sender, e)
+    Dim tmpClosedView As FDActionEditView = TSEditView
     TSEditView = Nothing
     UpdateMainFormUI()
+    If tmpClosedView IsNot Nothing Then tmpClosedView.Dispose()
 
     Logger.Debug("X---X TSEditView_ViewClosed - End")
   End Sub
