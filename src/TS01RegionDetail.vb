@@ -209,7 +209,7 @@ Public Class TS01RegionDetail
         With contentTable
             .Style.GridLines.All = border
 
-            .CellStyle.Padding.All = New Unit(12, UnitTypeEnum.Pica)
+            .CellStyle.Padding.All = New Unit(12, UnitTypeEnum.Point)
 
             BuildReportContentDetail(contentTable)
             BuildReportContentReportTotalGroup(contentTable)
@@ -370,11 +370,11 @@ Public Class TS01RegionDetail
     End Sub
 
     ''' <summary>
-    ''' This shadows rather than overrides. The fonts are released only when Dispose is called
-    ''' through a TS01RegionDetail reference.
+    ''' The fonts are released whichever reference Dispose is called through.
     ''' </summary>
-    Public Shadows Sub Dispose()
-        MyBase.Dispose()
+    Protected Overrides Sub Dispose(disposing As Boolean)
+        MyBase.Dispose(disposing)
+        If Not disposing Then Return
 
         If ReportHeadingFont IsNot Nothing Then ReportHeadingFont.Dispose()
         If ReportSubHeadingFont IsNot Nothing Then ReportSubHeadingFont.Dispose()
