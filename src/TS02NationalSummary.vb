@@ -336,8 +336,9 @@ Public Class TS02NationalSummary
     ''' The fonts belong to this instance and are released after the base document, so the report
     ''' cannot be built again afterwards.
     ''' </summary>
-    Public Overloads Sub Dispose()
-        MyBase.Dispose()
+    Protected Overrides Sub Dispose(disposing As Boolean)
+        MyBase.Dispose(disposing)
+        If Not disposing Then Return
 
         ReportHeadingFont?.Dispose()
         ReportSubHeadingFont?.Dispose()
