@@ -525,12 +525,14 @@ Public Class TSAnnualReportItem
         ' False means CurrentDBConnection is used directly as the connection string. Calls with
         ' the same string in the same context share one open connection through the manager.
         DataConnectionManager = Csla.Data.ConnectionManager(Of OleDb.OleDbConnection).GetManager(CurrentDBConnection, False)
-        Using cm As OleDb.OleDbCommand = DataConnectionManager.Connection.CreateCommand
-            cm.CommandText = sqlInsert
-            ' Must be the first parameter, to match the first PARAMETERS entry. DoInsertUpdate
-            ' appends everything else after it.
-            cm.Parameters.AddWithValue("TSAnnualReportID", _Id)
-            DoInsertUpdate(cm)
+        Using DataConnectionManager
+            Using cm As OleDb.OleDbCommand = DataConnectionManager.Connection.CreateCommand
+                cm.CommandText = sqlInsert
+                ' Must be the first parameter, to match the first PARAMETERS entry. DoInsertUpdate
+                ' appends everything else after it.
+                cm.Parameters.AddWithValue("TSAnnualReportID", _Id)
+                DoInsertUpdate(cm)
+            End Using
         End Using
     End Sub
 
@@ -555,7 +557,7 @@ Public Class TSAnnualReportItem
                         " ValueCutInTrespass IEEEDouble,  " & _
                         " VolumeFreeUsePermits_MBM IEEEDouble,  " & _
                         " ValueFreeUsePermits IEEEDouble, " & _
-                        " Comments Text ( 255 ); " & _
+                        " Comments LongText; " & _
                         " UPDATE TS_AnnualReport SET " & _
                         " TS_AnnualReport.TSAnnualReportID = [TSAnnualReportID],  " & _
                         " TS_AnnualReport.ReservationCode = [ReservationCode],  " & _
@@ -576,12 +578,14 @@ Public Class TSAnnualReportItem
                         "WHERE (((TS_AnnualReport.TSAnnualReportID)=[TSAnnualReportID]));"
 
         DataConnectionManager = Csla.Data.ConnectionManager(Of OleDb.OleDbConnection).GetManager(CurrentDBConnection, False)
-        Using cm As OleDb.OleDbCommand = DataConnectionManager.Connection.CreateCommand
-            cm.CommandText = sqlUpdate
-            ' First positional parameter, matching the first PARAMETERS entry. The same value also
-            ' selects the row in the WHERE clause.
-            cm.Parameters.AddWithValue("TSAnnualReportID", _Id)
-            DoInsertUpdate(cm)
+        Using DataConnectionManager
+            Using cm As OleDb.OleDbCommand = DataConnectionManager.Connection.CreateCommand
+                cm.CommandText = sqlUpdate
+                ' First positional parameter, matching the first PARAMETERS entry. The same value also
+                ' selects the row in the WHERE clause.
+                cm.Parameters.AddWithValue("TSAnnualReportID", _Id)
+                DoInsertUpdate(cm)
+            End Using
         End Using
     End Sub
 
@@ -623,12 +627,14 @@ Public Class TSAnnualReportItem
                         "FROM  TS_AnnualReport WHERE TS_AnnualReport.TSAnnualReportID = [TSAnnualReportID]"
 
         DataConnectionManager = Csla.Data.ConnectionManager(Of OleDb.OleDbConnection).GetManager(CurrentDBConnection, False)
-        Using cm As OleDb.OleDbCommand = DataConnectionManager.Connection.CreateCommand
-            cm.CommandText = sqlDelete
-            ' Whatever _Id holds is used. For a fetched row whose ID column was NULL, this is
-            ' Guid.Empty.
-            cm.Parameters.AddWithValue("TSAnnualReportID", _Id)
-            cm.ExecuteNonQuery()
+        Using DataConnectionManager
+            Using cm As OleDb.OleDbCommand = DataConnectionManager.Connection.CreateCommand
+                cm.CommandText = sqlDelete
+                ' Whatever _Id holds is used. For a fetched row whose ID column was NULL, this is
+                ' Guid.Empty.
+                cm.Parameters.AddWithValue("TSAnnualReportID", _Id)
+                cm.ExecuteNonQuery()
+            End Using
         End Using
 
     End Sub
