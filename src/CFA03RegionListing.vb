@@ -706,12 +706,12 @@ Public Class CFA03RegionListing
     End Sub
 
     ''' <summary>
-    ''' Because this shadows rather than overrides Dispose, the fonts are released only when Dispose
-    ''' is called through a CFA03RegionListing reference. The base document is disposed first,
+    ''' Runs through any reference Dispose is called on. The base document is disposed first,
     ''' before the fonts its content used.
     ''' </summary>
-    Public Shadows Sub Dispose()
-        MyBase.Dispose()
+    Protected Overrides Sub Dispose(disposing As Boolean)
+        MyBase.Dispose(disposing)
+        If Not disposing Then Return
 
         ReportHeadingFont?.Dispose()
         ReportSubHeadingFont?.Dispose()

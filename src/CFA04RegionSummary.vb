@@ -488,12 +488,12 @@ Public Class CFA04RegionSummary
     End Sub
 
     ''' <summary>
-    ''' Because this Shadows instead of overriding, the fonts are released only when Dispose is
-    ''' called through a reference typed as this class.
+    ''' Releases the fonts whichever reference Dispose is called through.
     ''' </summary>
-    Public Shadows Sub Dispose()
+    Protected Overrides Sub Dispose(disposing As Boolean)
 
-        MyBase.Dispose()
+        MyBase.Dispose(disposing)
+        If Not disposing Then Return
 
         ' The fonts are ReadOnly fields shared by every build of this instance. They are released
         ' only here, after the base document.

@@ -723,8 +723,9 @@ Public Class CFA06NationalSummary
     ''' Disposes the shared fonts after the base document. ClearReport does not dispose them, so
     ''' they survive rebuilds and go away only here.
     ''' </summary>
-    Public Overloads Sub Dispose()
-        MyBase.Dispose()
+    Protected Overrides Sub Dispose(disposing As Boolean)
+        MyBase.Dispose(disposing)
+        If Not disposing Then Return
 
         If (ReportHeadingFont IsNot Nothing) Then
             ReportHeadingFont.Dispose()

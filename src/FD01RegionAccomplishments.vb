@@ -145,11 +145,11 @@ Public Class FD01RegionAccomplishments
     End Sub
 
     ''' <summary>
-    ''' Overloads hides the base Dispose(), so the fonts are released only when Dispose is called
-    ''' through this type.
+    ''' The fonts are released whichever reference Dispose is called through.
     ''' </summary>
-    Public Overloads Sub Dispose()
-        MyBase.Dispose()
+    Protected Overrides Sub Dispose(disposing As Boolean)
+        MyBase.Dispose(disposing)
+        If Not disposing Then Return
 
         ' Cleanup
         If Me.ReportHeadingFont IsNot Nothing Then Me.ReportHeadingFont.Dispose()

@@ -418,8 +418,9 @@ Public Class FD03RegionRequests
   ''' The fonts are ReadOnly and created once per instance, and nothing recreates them, so build the
   ''' report before calling Dispose.
   ''' </summary>
-  Public Overloads Sub Dispose()
-    MyBase.Dispose()
+  Protected Overrides Sub Dispose(disposing As Boolean)
+    MyBase.Dispose(disposing)
+    If Not disposing Then Return
 
     If (Me.ReportHeadingFont IsNot Nothing) Then
       Me.ReportHeadingFont.Dispose()

@@ -323,8 +323,9 @@ Public Class FD04NationalAccomplishments
     ''' <summary>
     ''' The fonts are disposed here, so the instance cannot build another report after this.
     ''' </summary>
-    Public Overloads Sub Dispose()
-        MyBase.Dispose()
+    Protected Overrides Sub Dispose(disposing As Boolean)
+        MyBase.Dispose(disposing)
+        If Not disposing Then Return
 
         If ReportHeadingFont IsNot Nothing Then ReportHeadingFont.Dispose()
         If ReportSubHeadingFont IsNot Nothing Then ReportSubHeadingFont.Dispose()

@@ -349,12 +349,11 @@ Public Class FD05NationalInventory
 	End Sub
 
 	''' <summary>
-	''' Because this method Shadows rather than Overrides, it runs only when called through an
-	''' FD05NationalInventory reference. A call through the base type or IDisposable skips disposing
-	''' the fonts.
+	''' A call through this class, the base type or IDisposable also disposes the fonts.
 	''' </summary>
-	Public Shadows Sub Dispose()
-		MyBase.Dispose()
+	Protected Overrides Sub Dispose(disposing As Boolean)
+		MyBase.Dispose(disposing)
+		If Not disposing Then Return
 
 		' The fonts are shared by the styles set during BuildReport, so they are released only
 		' after the base document is disposed.

@@ -508,11 +508,12 @@ Public Class FMIP01ProjectVolume
     ''' <summary>
     ''' clean up memory
     ''' </summary>
-    Public Overloads Sub Dispose()
+    Protected Overrides Sub Dispose(disposing As Boolean)
 
         ' The base document is disposed first. The fonts below are used by the styles of its
         ' render objects, so they are released only after it.
-        MyBase.Dispose() ' component.dispose
+        MyBase.Dispose(disposing) ' component.dispose
+        If Not disposing Then Return
 
         If ReportHeadingFont IsNot Nothing Then ReportHeadingFont.Dispose()
         If ReportSubHeadingFont IsNot Nothing Then ReportSubHeadingFont.Dispose()

@@ -450,8 +450,9 @@ Public Class FMIP02ProjectPlans
     ''' The base document is disposed before the fonts. The fonts are ReadOnly and are created only
     ''' once, so the instance cannot build a report again after Dispose.
     ''' </summary>
-    Public Overloads Sub Dispose()
-        MyBase.Dispose()
+    Protected Overrides Sub Dispose(disposing As Boolean)
+        MyBase.Dispose(disposing)
+        If Not disposing Then Return
         If ReportHeadingFont IsNot Nothing Then ReportHeadingFont.Dispose()
         If ReportSubHeadingFont IsNot Nothing Then ReportSubHeadingFont.Dispose()
         If GroupHeadingFont IsNot Nothing Then GroupHeadingFont.Dispose()

@@ -118,10 +118,9 @@ Public Class FMIP03ProjectRequests
     ' <summary>
     ' Releases the report and its fonts.
     ' </summary>
-    Public Overloads Sub Dispose()
-        ' The cast calls Component's own Dispose. A plain Dispose() call here would resolve to
-        ' this overload and recurse.
-        DirectCast(Me, Component).Dispose()
+    Protected Overrides Sub Dispose(disposing As Boolean)
+        MyBase.Dispose(disposing)
+        If Not disposing Then Return
 
         ' The fonts are released only after the document, since its styles refer to them.
         If ReportHeadingFont IsNot Nothing Then

@@ -367,9 +367,10 @@ Public Class FMIP04ProjectDistributions
         ContentArea = New RenderArea()
     End Sub
 
-    Public Overloads Sub Dispose()
+    Protected Overrides Sub Dispose(disposing As Boolean)
         ' The document is disposed before the fonts because its styles still refer to them.
-        CType(Me, System.ComponentModel.Component).Dispose()
+        MyBase.Dispose(disposing)
+        If Not disposing Then Return
         If ReportHeadingFont IsNot Nothing Then ReportHeadingFont.Dispose()
         If ReportSubHeadingFont IsNot Nothing Then ReportSubHeadingFont.Dispose()
         If GroupHeadingFont IsNot Nothing Then GroupHeadingFont.Dispose()

@@ -345,8 +345,9 @@ Public Class FMIP06RegionDistributions
         Me.ContentArea = New C1.C1Preview.RenderArea
     End Sub
 
-    Public Shadows Sub Dispose()
-        MyBase.Dispose()
+    Protected Overrides Sub Dispose(disposing As Boolean)
+        MyBase.Dispose(disposing)
+        If Not disposing Then Return
 
         If Me.ReportHeadingFont IsNot Nothing Then Me.ReportHeadingFont.Dispose()
         If Me.ReportSubHeadingFont IsNot Nothing Then Me.ReportSubHeadingFont.Dispose()

@@ -485,9 +485,10 @@ Public Class FMIP07ForestryStatusReportToCongress
 
 #Region " IDisposable Support "
 
-    Public Overloads Sub Dispose()
+    Protected Overrides Sub Dispose(disposing As Boolean)
 
-        MyBase.Dispose()
+        MyBase.Dispose(disposing)
+        If Not disposing Then Return
 
         ' The fonts belong to this instance and are released here after the base document.
         If Not ReportHeadingFont Is Nothing Then ReportHeadingFont.Dispose()

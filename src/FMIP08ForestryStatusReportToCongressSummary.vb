@@ -556,12 +556,12 @@ Public Class FMIP08ForestryStatusReportToCongressSummary
         ContentArea = New RenderArea
     End Sub
     ''' <summary>
-    ''' Shadows hides the base Dispose only when it is called through this class's type. A call
-    ''' through a C1PrintDocument or IDisposable reference reaches the base method, and these fonts
-    ''' stay undisposed.
+    ''' A call through this class, a C1PrintDocument or IDisposable reference also disposes these
+    ''' fonts.
     ''' </summary>
-    Public Shadows Sub Dispose()
-        MyBase.Dispose()
+    Protected Overrides Sub Dispose(disposing As Boolean)
+        MyBase.Dispose(disposing)
+        If Not disposing Then Return
 
         ' Dispose of object variables
         If ReportHeadingFont IsNot Nothing Then
