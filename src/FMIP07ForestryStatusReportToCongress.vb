@@ -344,7 +344,7 @@ Public Class FMIP07ForestryStatusReportToCongress
 
             ' Column 0 of the totals row is left empty. Column 1 shows the plan start aggregate,
             ' which is a Max and not a Sum.
-            .Cells(3, 1).Text = "[CInt(Aggregates!CategoryTotalPlanPeriodStart.Value).ToString(""N0"")]"
+            .Cells(3, 1).Text = "[CInt(Aggregates!CategoryTotalPlanPeriodStart.Value).ToString(""D"")]"
             .Cells(3, 2).Text = "[CInt(Aggregates!CategoryTotalAccomplishedReforestAcres.Value).ToString(""N0"")]"
             .Cells(3, 3).Text = "[CInt(Aggregates!CategoryTotalEndingReforestAcres.Value).ToString(""N0"")]"
             .Cells(3, 4).Text = "[CInt(Aggregates!CategoryTotalAccomplishedCFSIAcres.Value).ToString(""N0"")]"
@@ -371,7 +371,7 @@ Public Class FMIP07ForestryStatusReportToCongress
             .Cells(4, 0).Style.Font = GroupHeadingFont
             .Cells(4, 0).Text = "NATIONAL TOTALS"
 
-            .Cells(5, 1).Text = "[CInt(Aggregates!ReportTotalPlanPeriodStart.Value).ToString(""N0"")]"
+            .Cells(5, 1).Text = "[CInt(Aggregates!ReportTotalPlanPeriodStart.Value).ToString(""D"")]"
             .Cells(5, 2).Text = "[CInt(Aggregates!ReportTotalAccomplishedReforestAcres.Value).ToString(""N0"")]"
             .Cells(5, 3).Text = "[CInt(Aggregates!ReportTotalEndingReforestAcres.Value).ToString(""N0"")]"
             .Cells(5, 4).Text = "[CInt(Aggregates!ReportTotalAccomplishedCFSIAcres.Value).ToString(""N0"")]"

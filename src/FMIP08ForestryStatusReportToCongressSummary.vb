@@ -359,7 +359,7 @@ Public Class FMIP08ForestryStatusReportToCongressSummary
             .Cells(0, 0).Text = "[Fields!RegionName.Value]"
 
             ' Plan Years
-            .Cells(0, 1).Text = "[CInt(Aggregates!CategoryTotalPlanPeriodStart.Value).ToString(""N0"")]"
+            .Cells(0, 1).Text = "[CInt(Aggregates!CategoryTotalPlanPeriodStart.Value).ToString(""D"")]"
 
             ' Reforestation
             .Cells(0, 2).Text = "[CInt(Aggregates!CategoryTotalAccomplishedReforestAcres.Value).ToString(""N0"")]"
@@ -405,7 +405,7 @@ Public Class FMIP08ForestryStatusReportToCongressSummary
             .Cells(4, 0).Text = "NATIONAL TOTALS"
 
             ' Plan Years
-            .Cells(5, 1).Text = "[CInt(Aggregates!ReportTotalPlanPeriodStart.Value).ToString(""N0"")]"
+            .Cells(5, 1).Text = "[CInt(Aggregates!ReportTotalPlanPeriodStart.Value).ToString(""D"")]"
 
             ' Reforestation
             .Cells(5, 2).Text = "[CInt(Aggregates!ReportTotalAccomplishedReforestAcres.Value).ToString(""N0"")]"

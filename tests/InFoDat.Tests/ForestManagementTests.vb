@@ -181,7 +181,7 @@ Public Class ForestManagementTests
     <InlineData("Project Accomplishments Listing", "Inventory plots remeasured +\| +2014 \| +2015 \| +\$9,500 \| +\$1,200 \| Completed")>
     <InlineData("National Distributions Listing", "\| Southwest TOTALS +\| +\$30,000 \|")>
     <InlineData("Forestry Status Report to Congress Detail", "\| Red Rock Reservation +\| +2011 \|")>
-    <InlineData("Forestry Status Report to Congress Summary", "\| Northwest +\| +2,012 \| +210 \| +1,470 \|")>
+    <InlineData("Forestry Status Report to Congress Summary", "\| Northwest +\| +2012 \| +210 \| +1,470 \|")>
     Public Sub ReportOpensThePreviewWithTheSampleRows(report As String, row As String)
         Using tab As New FmipTab()
             Assert.Matches(row, tab.Report(report))
