@@ -248,8 +248,8 @@ Public Class FDPlannedProjectsItem
             ' comparison, so change detection always compares two strings.
             If Not Comments.Equals(value) Then
                 _Comments = value
-                _Comments.Replace("""", " ")
-                _Comments.Replace("'", " ")
+                _Comments = _Comments.Replace("""", " ")
+                _Comments = _Comments.Replace("'", " ")
                 _isDirty = True
             End If
         End Set
