@@ -34,6 +34,7 @@ Partial Public Class CatalogOfForestAcresEdit
         ' False tells CSLA that CurrentDBConnection is the connection string itself, not a name to
         ' look up in configuration.
         DataConnectionManager = ConnectionManager(Of OleDbConnection).GetManager(CurrentDBConnection, False)
+        Using DataConnectionManager
         Using cm As OleDbCommand = DataConnectionManager.Connection.CreateCommand()
             cm.CommandType = CommandType.Text
             cm.CommandText = sb.ToString
@@ -69,6 +70,7 @@ Partial Public Class CatalogOfForestAcresEdit
                     CFAAgencyCode = String.Empty
                 End If
             End Using
+        End Using
         End Using
 
         Logger.Debug("X---X LoadReservationData - End")
@@ -135,6 +137,7 @@ Partial Public Class CatalogOfForestAcresEdit
         End With
 
         DataConnectionManager = ConnectionManager(Of OleDbConnection).GetManager(CurrentDBConnection, False)
+        Using DataConnectionManager
         Using cm As OleDbCommand = DataConnectionManager.Connection.CreateCommand()
             cm.CommandType = CommandType.Text
             ' Set the query string
@@ -164,6 +167,7 @@ Partial Public Class CatalogOfForestAcresEdit
                     End If
                 End If
             End Using
+        End Using
         End Using
         Logger.Debug("X---X LoadCFAData - End")
     End Sub
@@ -382,6 +386,7 @@ Partial Public Class CatalogOfForestAcresEdit
         LabelPlanningYearText.Text = CurrentPlanYear.ToString
 
         DataConnectionManager = ConnectionManager(Of OleDbConnection).GetManager(CurrentDBConnection, False)
+        Using DataConnectionManager
         ' Nothing is written when no edit was made. The flag and the OK button are reset either
         ' way.
         If CFADataChanged Then
@@ -401,6 +406,7 @@ Partial Public Class CatalogOfForestAcresEdit
                 DoInsertUpdate(cm)
             End Using
         End If
+        End Using
 
         CFADataChanged = False
         OKButton.Enabled = CFADataChanged

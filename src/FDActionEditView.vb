@@ -469,6 +469,7 @@ Public Class FDActionEditView
         ' With False, CurrentDBConnection is used as a full connection string rather than as a
         ' configuration name.
         DataConnectionManager = ConnectionManager(Of OleDbConnection).GetManager(CurrentDBConnection, False)
+        Using DataConnectionManager
 
         Using cmd As OleDbCommand = DataConnectionManager.Connection.CreateCommand()
             cmd.CommandType = CommandType.Text
@@ -481,6 +482,7 @@ Public Class FDActionEditView
                                                     dr.GetString(dr.GetOrdinal("FundingSourceDescription"))))
                 End While
             End Using
+        End Using
         End Using
 
         Logger.Debug("X---X GetFundingSourceList - End")

@@ -310,6 +310,7 @@ Public Class FMIPHistoryEditView
         End With
 
         DataConnectionManager = ConnectionManager(Of OleDbConnection).GetManager(CurrentDBConnection, False)
+        Using DataConnectionManager
 
         Using cmd As OleDbCommand = DataConnectionManager.Connection.CreateCommand
             cmd.CommandType = CommandType.Text
@@ -323,6 +324,7 @@ Public Class FMIPHistoryEditView
                     resultList.Add(New ManagementComponentListItem(reader.GetString(reader.GetOrdinal("ForestClass")), reader.GetString(reader.GetOrdinal("ForestClassDescription"))))
                 Loop
             End Using
+        End Using
         End Using
 
         Logger.Debug("X---X GetManagementComponentListData - End")

@@ -426,6 +426,7 @@ Public Class FMIPStatusEditView
         ' The False argument makes CurrentDBConnection be used as the connection string itself,
         ' not looked up as a configuration name.
         DataConnectionManager = ConnectionManager(Of OleDbConnection).GetManager(CurrentDBConnection, False)
+        Using DataConnectionManager
 
         'Get CurrentReservation Data
         Using myCommand As OleDbCommand = DataConnectionManager.Connection.CreateCommand()
@@ -471,6 +472,7 @@ Public Class FMIPStatusEditView
                 End If    'rows chk
             End Using     'dr
         End Using         'command
+        End Using
         Logger.Debug("X---X LoadReservationData - End")
     End Sub
 
@@ -496,6 +498,7 @@ Public Class FMIPStatusEditView
             & "      FMIP_StatusDetails.FiscalYear = " & CurrentPlanYear & ";"
 
         DataConnectionManager = ConnectionManager(Of OleDbConnection).GetManager(CurrentDBConnection, False)
+        Using DataConnectionManager
 
         'Get CurrentFMIP Data
         Using myCommand As OleDbCommand = DataConnectionManager.Connection.CreateCommand()
@@ -587,6 +590,7 @@ Public Class FMIPStatusEditView
                 End If
             End Using     'dr
         End Using         'command
+        End Using
 
         Logger.Debug("X---X LoadComponentVolumnData - End")
         Return
@@ -647,6 +651,7 @@ Public Class FMIPStatusEditView
                        & "ORDER By StatusNeedYear"
 
             DataConnectionManager = ConnectionManager(Of OleDbConnection).GetManager(CurrentDBConnection, False)
+            Using DataConnectionManager
 
             'Get CurrentFMIP Data
             Using myCommand As OleDbCommand = DataConnectionManager.Connection.CreateCommand()
@@ -671,6 +676,7 @@ Public Class FMIPStatusEditView
                     End While
                 End Using 'dr
             End Using     'cmd
+            End Using
         Next
         Logger.Debug("X---X GetSegmentNeedData - End")
         Return segmentNeedList
@@ -774,6 +780,7 @@ Public Class FMIPStatusEditView
                                                     "      FMIP_StatusDetails.FiscalYear = " & CurrentPlanYear
         'Create new connection to CurrentDB
         DataConnectionManager = ConnectionManager(Of OleDbConnection).GetManager(CurrentDBConnection, False)
+        Using DataConnectionManager
 
         If StatusRowIsNew Then
             Using ins As OleDbCommand = DataConnectionManager.Connection.CreateCommand()
@@ -793,6 +800,7 @@ Public Class FMIPStatusEditView
 
             DoInsertUpdate(myCommand)
         End Using     'command
+        End Using
 
         Logger.Debug("X---X UpdateComponentData - End")
         Return

@@ -14,7 +14,6 @@ Public Class RegionData : Inherits DataProvider
     MyBase.New(connectionString)    
   End Sub
 
-  Private DataConnectionManager As ConnectionManager(Of OleDbConnection)
 
 
   ''' <summary>
@@ -27,16 +26,19 @@ Public Class RegionData : Inherits DataProvider
 
     sql.Append("SELECT * FROM Regions ORDER BY RegionName;")
 
-    ' False tells the manager that ConnectionString is a full connection string, not a
-    ' configuration name.
-    DataConnectionManager = ConnectionManager(Of OleDbConnection).GetManager(ConnectionString,False)
+    Dim cn As New OleDbConnection(ConnectionString)
+    Try
+      cn.Open()
+      Using CommandManager As OleDbCommand = cn.CreateCommand()
 
-    Using CommandManager As OleDbCommand = DataConnectionManager.Connection.CreateCommand()
+        CommandManager.CommandType = CommandType.Text
+        CommandManager.CommandText = sql.ToString
 
-      CommandManager.CommandType = CommandType.Text
-      CommandManager.CommandText = sql.ToString
-
-      Return CommandManager.ExecuteReader()
-    End Using
+        Return CommandManager.ExecuteReader(CommandBehavior.CloseConnection)
+      End Using
+    Catch
+      cn.Dispose()
+      Throw
+    End Try
   End Function
 End Class

@@ -219,6 +219,7 @@ Public Class StateMainFormForestManagement
             .AppendLine()
             .AppendLine("ORDER BY FMIP_ForestClassDescriptions.ForestClassDescription;")
         End With
+        Using dbManager
         Using dbCommand As OleDbCommand = dbManager.Connection.CreateCommand
             dbCommand.CommandType = CommandType.Text
             dbCommand.CommandText = sqlCommand.ToString
@@ -231,6 +232,7 @@ Public Class StateMainFormForestManagement
                     listOfComponents.Add(New ManagementComponentListItem(dBReader.GetString(dBReader.GetOrdinal("ForestClass")), dBReader.GetString(dBReader.GetOrdinal("ForestClassDescription"))))
                 End While
             End Using
+        End Using
         End Using
         Logger.Debug("X---X GetManagementComponentListData - End")
         Return listOfComponents
