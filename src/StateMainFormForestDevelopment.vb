@@ -77,6 +77,8 @@ Public Class StateMainFormForestDevelopment
         Logger.Debug("X---X LoadReservationListData - Start")
         Me.StateSelectedMode = FDTSModeType.NoMode
         Me.StateForm.ClearFDModePressedState()
+        If Me.FDListView IsNot Nothing Then Me.FDListView.Dispose()
+        If Me.FDEditView IsNot Nothing Then Me.FDEditView.Dispose()
         Me.FDListView = Nothing
         Me.FDEditView = Nothing
 
@@ -124,6 +126,7 @@ Public Class StateMainFormForestDevelopment
                 Exit Sub
             Else
                 ' CShort throws OverflowException for a fiscal year above 32767.
+                If Me.FDListView IsNot Nothing Then Me.FDListView.Dispose()
                 Me.FDListView = New FDActionListView() With {.CurrentDBConnection = Me.StateForm.ApplicationContext.DataStore.ConnectionString,
                                                         .CurrentPlanYear = CShort(Me.StateForm.AppState.SelectedFiscalYear),
                                                         .RegionCode = Me.StateForm.AppState.SelectedRegion.RegionCode,
@@ -154,6 +157,7 @@ Public Class StateMainFormForestDevelopment
             ' message is shown. The edit view takes its mode from the item's ItemType.
             If Not Me.FDListView Is Nothing Then
                 If Not Me.FDListView.SelectedActionItem Is Nothing Then
+                    If Me.FDEditView IsNot Nothing Then Me.FDEditView.Dispose()
                     Me.FDEditView = New FDActionEditView(Me.FDListView.SelectedActionItem) With {
                         .CurrentDBConnection = Me.StateForm.ApplicationContext.DataStore.ConnectionString,
                         .CurrentPlanYear = CShort(Me.StateForm.AppState.SelectedFiscalYear),
@@ -196,6 +200,7 @@ Public Class StateMainFormForestDevelopment
         End Select
 
         If Me.FDEditView Is Nothing OrElse Not Me.FDEditView.IsDirty Then
+            If Me.FDEditView IsNot Nothing Then Me.FDEditView.Dispose()
             Me.FDEditView = New FDActionEditView(newFDTSItem) With {
                 .CurrentDBConnection = Me.StateForm.ApplicationContext.DataStore.ConnectionString,
                 .CurrentPlanYear = CShort(Me.StateForm.AppState.SelectedFiscalYear),
@@ -240,6 +245,7 @@ Public Class StateMainFormForestDevelopment
                                 CType(selectedItem, FDPlannedProjectsItem).CurrentDBConnection = Me.StateForm.ApplicationContext.DataStore.ConnectionString
                         End Select
                         ' Reload Data List
+                        If Me.FDListView IsNot Nothing Then Me.FDListView.Dispose()
                         Me.FDListView = New FDActionListView() With {.CurrentDBConnection = Me.StateForm.ApplicationContext.DataStore.ConnectionString,
                                                     .CurrentPlanYear = CShort(Me.StateForm.AppState.SelectedFiscalYear),
                                                     .RegionCode = Me.StateForm.AppState.SelectedRegion.RegionCode,
@@ -345,6 +351,7 @@ Public Class StateMainFormForestDevelopment
     Private Sub FDEditView_ActionItemSaved(sender As Object, e As EventArgs) Handles FDEditView.ActionItemSaved
         Logger.Debug("X---X FDEditView_ActionItemSaved - Start")
         ' Reread and rebind data to selected region
+        If Me.FDListView IsNot Nothing Then Me.FDListView.Dispose()
         Me.FDListView = New FDActionListView() With {.CurrentDBConnection = Me.StateForm.ApplicationContext.DataStore.ConnectionString,
                                                      .CurrentPlanYear = CShort(Me.StateForm.AppState.SelectedFiscalYear),
                                                      .RegionCode = Me.StateForm.AppState.SelectedRegion.RegionCode,
@@ -360,9 +367,11 @@ Public Class StateMainFormForestDevelopment
     Private Sub FDEditView_ViewClosed(sender As Object, e As EventArgs) Handles FDEditView.ViewClosed
         Logger.Debug("X---X FDEditView_ViewClosed - Start")
         If FDEditView.IsDirty Then FDEditView_ActionItemSaved(sender, e)
+        Dim tmpClosedView As FDActionEditView = Me.FDEditView
         Me.FDEditView = Nothing
 
         Me.UpdateMainFormUI()
+        If tmpClosedView IsNot Nothing Then tmpClosedView.Dispose()
         Logger.Debug("X---X FDEditView_ViewClosed - End")
     End Sub
 #End Region

@@ -108,6 +108,9 @@ Public Class StateMainFormForestManagement
         Next
         ' Dropping the references leaves UpdateMainFormUI with no view to show until a mode or
         ' component is picked again.
+        If FMIPStatusEditView IsNot Nothing Then FMIPStatusEditView.Dispose()
+        If FMIPHistoryListView IsNot Nothing Then FMIPHistoryListView.Dispose()
+        If FMIPHistoryEditView IsNot Nothing Then FMIPHistoryEditView.Dispose()
         FMIPStatusEditView = Nothing
         FMIPHistoryListView = Nothing
         FMIPHistoryEditView = Nothing
@@ -309,6 +312,7 @@ Public Class StateMainFormForestManagement
                         End Select
                         ' A new list is built on every entry to this mode, using the fiscal year
                         ' and region selected at that moment.
+                        If FMIPHistoryListView IsNot Nothing Then FMIPHistoryListView.Dispose()
                         FMIPHistoryListView = New FMIPHistoryListView With {.CurrentDBConnection = StateForm.ApplicationContext.DataStore.ConnectionString, .CurrentPlanYear = StateForm.AppState.SelectedFiscalYear, .RegionCode = StateForm.AppState.SelectedRegion.RegionCode, .ViewMode = StateHistoryContentType}
                     End If
                 Case FMIPModeType.Accomplishments
@@ -325,6 +329,7 @@ Public Class StateMainFormForestManagement
                         Exit Sub
                     Else
                         CurrentEntryTypeName = "FMIP Accomplishment entry"
+                        If FMIPHistoryListView IsNot Nothing Then FMIPHistoryListView.Dispose()
                         FMIPHistoryListView = New FMIPHistoryListView With {.CurrentDBConnection = StateForm.ApplicationContext.DataStore.ConnectionString, .CurrentPlanYear = StateForm.AppState.SelectedFiscalYear, .RegionCode = StateForm.AppState.SelectedRegion.RegionCode, .ViewMode = FMIPHistoryContentType.Accomplishment}
                     End If
             End Select
@@ -339,6 +344,7 @@ Public Class StateMainFormForestManagement
         ' A clean status view is simply replaced for the new component. A dirty one is kept and
         ' the user is told instead.
         If FMIPStatusEditView Is Nothing OrElse Not FMIPStatusEditView.IsDirty Then
+            If FMIPStatusEditView IsNot Nothing Then FMIPStatusEditView.Dispose()
             FMIPStatusEditView = New FMIPStatusEditView With {.CurrentDBConnection = StateForm.ApplicationContext.DataStore.ConnectionString, .CurrentPlanYear = StateForm.AppState.SelectedFiscalYear, .ReservationCode = SelectedReservation.ReservationCode, .ForestTypeCode = componenentItem.ComponentCode, .ForestTypeName = componenentItem.ComponentDescription}
             Logger.Info(String.Format("Editing {0} data for {1}", CurrentEntryTypeName, SelectedReservation.ForestName))
         Else
@@ -359,6 +365,7 @@ Public Class StateMainFormForestManagement
                     ShowRegionUnlockMessage()
                     Exit Sub
                 End If
+                If FMIPHistoryEditView IsNot Nothing Then FMIPHistoryEditView.Dispose()
                 FMIPHistoryEditView = New FMIPHistoryEditView(FMIPHistoryListView.SelectedHistoryItem) With {.CurrentDBConnection = StateForm.ApplicationContext.DataStore.ConnectionString, .RegionCode = StateForm.AppState.SelectedRegion.RegionCode, .ViewMode = FMIPHistoryListView.SelectedHistoryItem.ItemType}
                 Logger.Info(String.Format("Editing {0} data for {1}", CurrentEntryTypeName, FMIPHistoryListView.SelectedHistoryItem.ForestName))
             End If
@@ -392,6 +399,7 @@ Public Class StateMainFormForestManagement
         If FMIPHistoryEditView Is Nothing Then
             ' The new item is only shown when no edit view is open. Otherwise it is discarded and
             ' the message is shown.
+            If FMIPHistoryEditView IsNot Nothing Then FMIPHistoryEditView.Dispose()
             FMIPHistoryEditView = New FMIPHistoryEditView(newHistoryItem) With {.CurrentDBConnection = StateForm.ApplicationContext.DataStore.ConnectionString, .RegionCode = StateForm.AppState.SelectedRegion.RegionCode, .ViewMode = newHistoryItem.ItemType}
             Logger.Info(String.Format("Adding new {0}", CurrentEntryTypeName))
         Else
@@ -422,6 +430,7 @@ Public Class StateMainFormForestManagement
                             DirectCast(historyItem, FMIPAccomplishmentItem).CurrentDBConnection = StateForm.ApplicationContext.DataStore.ConnectionString
                     End Select
                     ' The list view is rebuilt before Remove and Save run on the captured item.
+                    If FMIPHistoryListView IsNot Nothing Then FMIPHistoryListView.Dispose()
                     FMIPHistoryListView = New FMIPHistoryListView With {.CurrentDBConnection = StateForm.ApplicationContext.DataStore.ConnectionString, .CurrentPlanYear = StateForm.AppState.SelectedFiscalYear, .RegionCode = StateForm.AppState.SelectedRegion.RegionCode, .ViewMode = historyItem.ItemType}
                     historyItem.Remove()
                     historyItem.Save()
@@ -562,8 +571,10 @@ Public Class StateMainFormForestManagement
 
     Private Sub FMIPStatusEditView_ViewClosed(sender As Object, e As EventArgs) Handles FMIPStatusEditView.ViewClosed
         Logger.Debug("X---X FMIPStatusEditView_ViewClosed - Start")
+        Dim tmpClosedView As FMIPStatusEditView = FMIPStatusEditView
         FMIPStatusEditView = Nothing
         UpdateMainFormUI()
+        If tmpClosedView IsNot Nothing Then tmpClosedView.Dispose()
         Logger.Debug("X---X FMIPStatusEditView_ViewClosed - End")
     End Sub
 
@@ -571,6 +582,7 @@ Public Class StateMainFormForestManagement
         Logger.Debug("X---X FMIPHistoryEditView_HistoryItemSaved - Start")
         ' Only the list is rebuilt here, with the saved item's mode. It reaches the panel on the
         ' next UpdateMainFormUI, such as the one run when the edit view closes.
+        If FMIPHistoryListView IsNot Nothing Then FMIPHistoryListView.Dispose()
         FMIPHistoryListView = New FMIPHistoryListView With {.CurrentDBConnection = StateForm.ApplicationContext.DataStore.ConnectionString, .CurrentPlanYear = StateForm.AppState.SelectedFiscalYear, .RegionCode = StateForm.AppState.SelectedRegion.RegionCode, .ViewMode = DirectCast(sender, FMIPHistoryEditView).ViewMode}
         Logger.Debug("X---X FMIPHistoryEditView_HistoryItemSaved - End")
     End Sub
@@ -580,8 +592,10 @@ Public Class StateMainFormForestManagement
         ' A still dirty item holds edits that were not saved; the list is rebuilt as after a save.
         ' Clearing the WithEvents field detaches its handlers and lets a new edit or add start.
         If FMIPHistoryEditView.IsDirty Then FMIPHistoryEditView_HistoryItemSaved(sender, e)
+        Dim tmpClosedView As FMIPHistoryEditView = FMIPHistoryEditView
         FMIPHistoryEditView = Nothing
         UpdateMainFormUI()
+        If tmpClosedView IsNot Nothing Then tmpClosedView.Dispose()
         Logger.Debug("X---X FMIPHistoryEditView_ViewClosed - End")
     End Sub
 

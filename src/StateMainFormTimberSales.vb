@@ -91,6 +91,7 @@ Public Class StateMainFormTimberSales
 
     If TSEditView Is Nothing Then
       If TSListView.SelectedActionItem IsNot Nothing Then
+        If TSEditView IsNot Nothing Then TSEditView.Dispose()
         TSEditView = New FDActionEditView(TSListView.SelectedActionItem) With {
             .CurrentDBConnection = StateForm.ApplicationContext.DataStore.ConnectionString,
             .CurrentPlanYear = CShort(StateForm.AppState.SelectedFiscalYear),
@@ -111,6 +112,7 @@ Public Class StateMainFormTimberSales
 
     Dim tmpNewTSItem As New TSAnnualReportItem(StateForm.AppState.SelectedRegion.RegionCode, CShort(StateForm.AppState.SelectedFiscalYear))
     If TSEditView Is Nothing Then
+      If TSEditView IsNot Nothing Then TSEditView.Dispose()
       TSEditView = New FDActionEditView(tmpNewTSItem) With {
           .CurrentDBConnection = StateForm.ApplicationContext.DataStore.ConnectionString,
           .CurrentPlanYear = CShort(StateForm.AppState.SelectedFiscalYear),
