@@ -60,10 +60,12 @@ Public Class StartupTests
         End Using
     End Sub
 
-    <Fact>
-    Public Sub MismatchedRetypeShowsTheMessageAndLeavesThePasswordAsItWas()
+    <Theory>
+    <InlineData("pine2017", Nothing)>
+    <InlineData("pine2016", "pine2017")>
+    Public Sub MismatchedRetypeShowsTheMessageAndLeavesThePasswordAsItWas(retype As String, newPasswordAfterRetype As String)
         Using app As New StartedApp()
-            app.LogOn("jdoe", "forest2015", "pine2016", "pine2017")
+            app.LogOn("jdoe", "forest2015", "pine2016", retype, newPasswordAfterRetype)
             Assert.Equal({"The new password and retyped password do not match"}, app.Messages)
             Using dal As New IdentityDal
                 Assert.True(dal.VerifyUser("jdoe", "forest2015"))
@@ -308,8 +310,10 @@ Friend Class StartedApp
     End Sub
 
     ''' <summary>File ▸ Log On…: fills the dialog (and the change-password boxes when a new password is given) and clicks
-    ''' Log On, which first takes the focus from the box the user typed in last.</summary>
-    Public Sub LogOn(user As String, password As String, Optional newPassword As String = Nothing, Optional retype As String = Nothing)
+    ''' Log On, which first takes the focus from the box the user typed in last; a new password given after the retype is
+    ''' typed into its box once the retype box is left.</summary>
+    Public Sub LogOn(user As String, password As String, Optional newPassword As String = Nothing, Optional retype As String = Nothing,
+                     Optional newPasswordAfterRetype As String = Nothing)
         Answers.Enqueue(Sub(dialog)
                             CType(Part(dialog, "C1TextBoxLogonUserName"), TextBox).Text = user
                             CType(Part(dialog, "C1TextBoxLogonPassword"), TextBox).Text = password
@@ -318,6 +322,10 @@ Friend Class StartedApp
                                 CType(Part(dialog, "C1TextBoxNewPassword"), TextBox).Text = newPassword
                                 CType(Part(dialog, "C1TextBoxRetypePassword"), TextBox).Text = retype
                                 CType(Part(dialog, "C1TextBoxRetypePassword"), TextBox).Select()
+                                If newPasswordAfterRetype IsNot Nothing Then
+                                    CType(Part(dialog, "C1TextBoxNewPassword"), TextBox).Select()
+                                    CType(Part(dialog, "C1TextBoxNewPassword"), TextBox).Text = newPasswordAfterRetype
+                                End If
                             End If
                             Dim logOnButton As Button = CType(Part(dialog, "C1ButtonLogon"), Button)
                             logOnButton.Select()
