@@ -1263,7 +1263,7 @@ Public Class CFAReportChart
 		' item 4, page 1 gives p = 4.
 		Dim p As Integer = ((Me.currentDocument - 1) * Me.totalPages) + Me.currentPage
 		' Reaching ToPage ends the job even when more pages or items remain.
-		Dim pp As Boolean = Me.PrinterSettings.PrintRange <> PrintRange.AllPages AndAlso p.Equals(Me.PrinterSettings.ToPage)
+		Dim atToPage As Boolean = Me.PrinterSettings.PrintRange <> PrintRange.AllPages AndAlso p.Equals(Me.PrinterSettings.ToPage)
 
 		' When p is past ToPage nothing is drawn. HasMorePages keeps its default False, so that
 		' page comes out empty and the job ends.
@@ -1275,10 +1275,10 @@ Public Class CFAReportChart
 
 			' Pages within the current item come first. The next branch moves to the following
 			' item only after the last page of this one.
-			If Me.currentPage < Me.totalPages AndAlso Not pp Then
+			If Me.currentPage < Me.totalPages AndAlso Not atToPage Then
 				e.HasMorePages = True
 				Me.currentPage += 1
-			ElseIf Me.currentDocument < Me.totalDocuments AndAlso Not pp Then
+			ElseIf Me.currentDocument < Me.totalDocuments AndAlso Not atToPage Then
 				e.HasMorePages = True
 				Me.currentDocument += 1
 				Me.currentPage = 1

@@ -24,8 +24,8 @@ Friend Module CFAReports
         ' text for creating all "lines" of data
         Dim queryFieldsDetail, detailFields, detailGroupBy As String
 
-        ' text for creating XXXX totals "lines" of data
-        Dim XXXXFields, XXXXGroupBy As String
+        ' text for creating summary totals "lines" of data
+        Dim summaryFields, summaryGroupBy As String
 
 
         ' Whatever replaces [SELECTFIELDS] must end with a comma, because the default year and
@@ -117,7 +117,7 @@ Friend Module CFAReports
         ' These literal columns use the same aliases as detailFields, so CFAChartInfoItem reads a
         ' summary row the same way as a detail row. Both UNION halves use this list, which keeps
         ' their columns in the same order.
-        XXXXFields = "'ALL' AS RegionCode, " & _
+        summaryFields = "'ALL' AS RegionCode, " & _
                         "'ALL REGIONS' AS RegionName, " & _
                         "'ALL' AS AgencyCode, " & _
                         "'ALL AGENCIES' AS AgencyName, " & _
@@ -153,7 +153,7 @@ Friend Module CFAReports
 
         ' This must repeat the constant select expressions so that the only real grouping left is
         ' the trust value.
-        XXXXGroupBy = "'ALL', " & _
+        summaryGroupBy = "'ALL', " & _
                         "'ALL REGIONS', " & _
                         "'ALL', " & _
                         "'ALL AGENCIES', " & _
@@ -209,16 +209,16 @@ Friend Module CFAReports
 
             Case ReportType.CFARegionalSummary
                 'Region Specific Summary
-                fullQueryString = fullQueryString.Replace("[SELECTFIELDS]", XXXXFields)
+                fullQueryString = fullQueryString.Replace("[SELECTFIELDS]", summaryFields)
                 fullQueryString = fullQueryString.Replace("[FORESTSELECTOR]", forestSelector)
                 fullQueryString = fullQueryString.Replace("[SELECTTRUSTINFO]", selectTrustInfoAll)
-                fullQueryString = fullQueryString.Replace("[GROUPBYFIELDS]", XXXXGroupBy)
+                fullQueryString = fullQueryString.Replace("[GROUPBYFIELDS]", summaryGroupBy)
                 fullQueryString = fullQueryString.Replace("[GROUPBYTRUSTINFO]", groupByTrustInfo)
 
-                fullQueryStringSubQuery = fullQueryStringSubQuery.Replace("[SELECTFIELDS]", XXXXFields)
+                fullQueryStringSubQuery = fullQueryStringSubQuery.Replace("[SELECTFIELDS]", summaryFields)
                 fullQueryStringSubQuery = fullQueryStringSubQuery.Replace("[FORESTSELECTOR]", allForestsSelector)
                 fullQueryStringSubQuery = fullQueryStringSubQuery.Replace("[SELECTTRUSTINFO]", selectTrustInfoNonTrust)
-                fullQueryStringSubQuery = fullQueryStringSubQuery.Replace("[GROUPBYFIELDS]", XXXXGroupBy)
+                fullQueryStringSubQuery = fullQueryStringSubQuery.Replace("[GROUPBYFIELDS]", summaryGroupBy)
                 fullQueryStringSubQuery = fullQueryStringSubQuery.Replace("[GROUPBYTRUSTINFO]", trustInfo)
 
                 ' The summary is filtered only for a specific region, and both halves get the
