@@ -328,7 +328,7 @@ Public Class CFA04RegionSummary
             ' the subtotal for the group it closes.
             BuildReportContentTrustTotalAggregates(trustGroup)
 
-            ' This is bound to trustGroup as well, but RunningEnum.None sums across every row of
+            ' This is bound to trustGroup as well, but RunningEnum.All sums across every row of
             ' the data set instead of restarting at each trust group. The result is the grand
             ' totals in row 5.
             BuildReportContentReportTotalAggregates(trustGroup)
@@ -442,17 +442,17 @@ Public Class CFA04RegionSummary
         With DataSchema.Aggregates
 
             .Add(New Aggregate("ReportTotalReservation", "Fields!ReservationAcres.Value", _
-                group.DataBinding, RunningEnum.None, AggregateFuncEnum.Sum))
+                group.DataBinding, RunningEnum.All, AggregateFuncEnum.Sum))
             .Add(New Aggregate("ReportTotalForest", "Fields!ForestAcres.Value", _
-                group.DataBinding, RunningEnum.None, AggregateFuncEnum.Sum))
+                group.DataBinding, RunningEnum.All, AggregateFuncEnum.Sum))
             .Add(New Aggregate("ReportTotalTimbered", "Fields!TimberedAcres.Value", _
-                group.DataBinding, RunningEnum.None, AggregateFuncEnum.Sum))
+                group.DataBinding, RunningEnum.All, AggregateFuncEnum.Sum))
             .Add(New Aggregate("ReportTotalWoodland", "Fields!WoodlandAcres.Value", _
-                group.DataBinding, RunningEnum.None, AggregateFuncEnum.Sum))
+                group.DataBinding, RunningEnum.All, AggregateFuncEnum.Sum))
             .Add(New Aggregate("ReportTotalUnResAccessTimberCommercial", "Fields!UnrvAccsTimbComm.Value", _
-                group.DataBinding, RunningEnum.None, AggregateFuncEnum.Sum))
+                group.DataBinding, RunningEnum.All, AggregateFuncEnum.Sum))
             .Add(New Aggregate("ReportTotalUnResAccessWoodlandCommercial", "Fields!UnrvAccsWoodComm.Value", _
-                group.DataBinding, RunningEnum.None, AggregateFuncEnum.Sum))
+                group.DataBinding, RunningEnum.All, AggregateFuncEnum.Sum))
 
         End With
 

@@ -616,46 +616,46 @@ Public Class CFA05NationalListing
     End Sub
 
     Private Sub BuildReportContentReportTotalAggregates(group As TableVectorGroup)
-        ' These use the trust group's binding with RunningEnum.None and are read only in rows
-        ' 11-15, which lie outside the trust group. Each name must match an Aggregates! reference
-        ' in BuildReportContentReportTotalGroup exactly.
+        ' These use the trust group's binding with RunningEnum.All, which runs on past each trust
+        ' group, and are read only in rows 11-15, which lie outside the trust group. Each name
+        ' must match an Aggregates! reference in BuildReportContentReportTotalGroup exactly.
         With DataSchema.Aggregates
 
             'Report Total
-            .Add(New Aggregate("ReportTotalReservation", "Fields!ReservationAcres.Value", group.DataBinding, RunningEnum.[None], AggregateFuncEnum.Sum))
-            .Add(New Aggregate("ReportTotalForest", "Fields!ForestAcres.Value", group.DataBinding, RunningEnum.[None], AggregateFuncEnum.Sum))
-            .Add(New Aggregate("ReportTotalNonForest", "Fields!NonforestAcres.Value", group.DataBinding, RunningEnum.[None], AggregateFuncEnum.Sum))
-            .Add(New Aggregate("ReportTotalUnReserve", "Fields!UnResvAcres.Value", group.DataBinding, RunningEnum.[None], AggregateFuncEnum.Sum))
-            .Add(New Aggregate("ReportTotalUnResAccess", "Fields!UnrvAccs.Value", group.DataBinding, RunningEnum.[None], AggregateFuncEnum.Sum))
-            .Add(New Aggregate("ReportTotalUnResAccessTimber", "Fields!UnrvAccsTimb.Value", group.DataBinding, RunningEnum.[None], AggregateFuncEnum.Sum))
-            .Add(New Aggregate("ReportTotalUnResAccessTimberCommercial", "Fields!UnrvAccsTimbComm.Value", group.DataBinding, RunningEnum.[None], AggregateFuncEnum.Sum))
-            .Add(New Aggregate("ReportTotalUnResAccessTimberNonCommercial", "Fields!UnrvAccsTimbNcom.Value", group.DataBinding, RunningEnum.[None], AggregateFuncEnum.Sum))
-            .Add(New Aggregate("ReportTotalUnResAccessWoodland", "Fields!UnrvAccsWood.Value", group.DataBinding, RunningEnum.[None], AggregateFuncEnum.Sum))
-            .Add(New Aggregate("ReportTotalUnResAccessWoodlandCommercial", "Fields!UnrvAccsWoodComm.Value", group.DataBinding, RunningEnum.[None], AggregateFuncEnum.Sum))
-            .Add(New Aggregate("ReportTotalUnResAccessWoodlandNonCommercial", "Fields!UnrvAccsWoodNcom.Value", group.DataBinding, RunningEnum.[None], AggregateFuncEnum.Sum))
-            .Add(New Aggregate("ReportTotalUnResInAccess", "Fields!UnrvInac.Value", group.DataBinding, RunningEnum.[None], AggregateFuncEnum.Sum))
-            .Add(New Aggregate("ReportTotalUnResInAccessTimber", "Fields!UnrvInacTimb.Value", group.DataBinding, RunningEnum.[None], AggregateFuncEnum.Sum))
-            .Add(New Aggregate("ReportTotalUnResInAccessTimberProductive", "Fields!UnrvInacTimbProd.Value", group.DataBinding, RunningEnum.[None], AggregateFuncEnum.Sum))
-            .Add(New Aggregate("ReportTotalUnResInAccessTimberUnProductive", "Fields!UnrvInacTimbUnpr.Value", group.DataBinding, RunningEnum.[None], AggregateFuncEnum.Sum))
-            .Add(New Aggregate("ReportTotalUnResInAccessWoodland", "Fields!UnrvInacWood.Value", group.DataBinding, RunningEnum.[None], AggregateFuncEnum.Sum))
-            .Add(New Aggregate("ReportTotalUnResInAccessWoodlandProductive", "Fields!UnrvInacWoodProd.Value", group.DataBinding, RunningEnum.[None], AggregateFuncEnum.Sum))
-            .Add(New Aggregate("ReportTotalUnResInAccessWoodLandUnProductive", "Fields!UnrvInacWoodUnpr.Value", group.DataBinding, RunningEnum.[None], AggregateFuncEnum.Sum))
+            .Add(New Aggregate("ReportTotalReservation", "Fields!ReservationAcres.Value", group.DataBinding, RunningEnum.All, AggregateFuncEnum.Sum))
+            .Add(New Aggregate("ReportTotalForest", "Fields!ForestAcres.Value", group.DataBinding, RunningEnum.All, AggregateFuncEnum.Sum))
+            .Add(New Aggregate("ReportTotalNonForest", "Fields!NonforestAcres.Value", group.DataBinding, RunningEnum.All, AggregateFuncEnum.Sum))
+            .Add(New Aggregate("ReportTotalUnReserve", "Fields!UnResvAcres.Value", group.DataBinding, RunningEnum.All, AggregateFuncEnum.Sum))
+            .Add(New Aggregate("ReportTotalUnResAccess", "Fields!UnrvAccs.Value", group.DataBinding, RunningEnum.All, AggregateFuncEnum.Sum))
+            .Add(New Aggregate("ReportTotalUnResAccessTimber", "Fields!UnrvAccsTimb.Value", group.DataBinding, RunningEnum.All, AggregateFuncEnum.Sum))
+            .Add(New Aggregate("ReportTotalUnResAccessTimberCommercial", "Fields!UnrvAccsTimbComm.Value", group.DataBinding, RunningEnum.All, AggregateFuncEnum.Sum))
+            .Add(New Aggregate("ReportTotalUnResAccessTimberNonCommercial", "Fields!UnrvAccsTimbNcom.Value", group.DataBinding, RunningEnum.All, AggregateFuncEnum.Sum))
+            .Add(New Aggregate("ReportTotalUnResAccessWoodland", "Fields!UnrvAccsWood.Value", group.DataBinding, RunningEnum.All, AggregateFuncEnum.Sum))
+            .Add(New Aggregate("ReportTotalUnResAccessWoodlandCommercial", "Fields!UnrvAccsWoodComm.Value", group.DataBinding, RunningEnum.All, AggregateFuncEnum.Sum))
+            .Add(New Aggregate("ReportTotalUnResAccessWoodlandNonCommercial", "Fields!UnrvAccsWoodNcom.Value", group.DataBinding, RunningEnum.All, AggregateFuncEnum.Sum))
+            .Add(New Aggregate("ReportTotalUnResInAccess", "Fields!UnrvInac.Value", group.DataBinding, RunningEnum.All, AggregateFuncEnum.Sum))
+            .Add(New Aggregate("ReportTotalUnResInAccessTimber", "Fields!UnrvInacTimb.Value", group.DataBinding, RunningEnum.All, AggregateFuncEnum.Sum))
+            .Add(New Aggregate("ReportTotalUnResInAccessTimberProductive", "Fields!UnrvInacTimbProd.Value", group.DataBinding, RunningEnum.All, AggregateFuncEnum.Sum))
+            .Add(New Aggregate("ReportTotalUnResInAccessTimberUnProductive", "Fields!UnrvInacTimbUnpr.Value", group.DataBinding, RunningEnum.All, AggregateFuncEnum.Sum))
+            .Add(New Aggregate("ReportTotalUnResInAccessWoodland", "Fields!UnrvInacWood.Value", group.DataBinding, RunningEnum.All, AggregateFuncEnum.Sum))
+            .Add(New Aggregate("ReportTotalUnResInAccessWoodlandProductive", "Fields!UnrvInacWoodProd.Value", group.DataBinding, RunningEnum.All, AggregateFuncEnum.Sum))
+            .Add(New Aggregate("ReportTotalUnResInAccessWoodLandUnProductive", "Fields!UnrvInacWoodUnpr.Value", group.DataBinding, RunningEnum.All, AggregateFuncEnum.Sum))
 
-            .Add(New Aggregate("ReportTotalReserve", "Fields!ResvAcres.Value", group.DataBinding, RunningEnum.[None], AggregateFuncEnum.Sum))
-            .Add(New Aggregate("ReportTotalResAccess", "Fields!ResvAccs.Value", group.DataBinding, RunningEnum.[None], AggregateFuncEnum.Sum))
-            .Add(New Aggregate("ReportTotalResAccessTimber", "Fields!ResvAccsTimb.Value", group.DataBinding, RunningEnum.[None], AggregateFuncEnum.Sum))
-            .Add(New Aggregate("ReportTotalResAccessTimberProductive", "Fields!ResvAccsTimbProd.Value", group.DataBinding, RunningEnum.[None], AggregateFuncEnum.Sum))
-            .Add(New Aggregate("ReportTotalResAccessTimberUnProductive", "Fields!ResvAccsTimbUnpr.Value", group.DataBinding, RunningEnum.[None], AggregateFuncEnum.Sum))
-            .Add(New Aggregate("ReportTotalResAccessWoodland", "Fields!ResvAccsWood.Value", group.DataBinding, RunningEnum.[None], AggregateFuncEnum.Sum))
-            .Add(New Aggregate("ReportTotalResAccessWoodlandProductive", "Fields!ResvAccsWoodProd.Value", group.DataBinding, RunningEnum.[None], AggregateFuncEnum.Sum))
-            .Add(New Aggregate("ReportTotalResAccessWoodlandUnProductive", "Fields!ResvAccsWoodUnpr.Value", group.DataBinding, RunningEnum.[None], AggregateFuncEnum.Sum))
-            .Add(New Aggregate("ReportTotalResInAccess", "Fields!ResvInac.Value", group.DataBinding, RunningEnum.[None], AggregateFuncEnum.Sum))
-            .Add(New Aggregate("ReportTotalResInAccessTimber", "Fields!ResvInacTimb.Value", group.DataBinding, RunningEnum.[None], AggregateFuncEnum.Sum))
-            .Add(New Aggregate("ReportTotalResInAccessTimberProductive", "Fields!ResvInacTimbProd.Value", group.DataBinding, RunningEnum.[None], AggregateFuncEnum.Sum))
-            .Add(New Aggregate("ReportTotalResInAccessTimberUnProductive", "Fields!ResvInacTimbUnpr.Value", group.DataBinding, RunningEnum.[None], AggregateFuncEnum.Sum))
-            .Add(New Aggregate("ReportTotalResInAccessWoodland", "Fields!ResvInacWood.Value", group.DataBinding, RunningEnum.[None], AggregateFuncEnum.Sum))
-            .Add(New Aggregate("ReportTotalResInAccessWoodlandProductive", "Fields!ResvInacWoodProd.Value", group.DataBinding, RunningEnum.[None], AggregateFuncEnum.Sum))
-            .Add(New Aggregate("ReportTotalResInAccessWoodlandUnProductive", "Fields!ResvInacWoodUnpr.Value", group.DataBinding, RunningEnum.[None], AggregateFuncEnum.Sum))
+            .Add(New Aggregate("ReportTotalReserve", "Fields!ResvAcres.Value", group.DataBinding, RunningEnum.All, AggregateFuncEnum.Sum))
+            .Add(New Aggregate("ReportTotalResAccess", "Fields!ResvAccs.Value", group.DataBinding, RunningEnum.All, AggregateFuncEnum.Sum))
+            .Add(New Aggregate("ReportTotalResAccessTimber", "Fields!ResvAccsTimb.Value", group.DataBinding, RunningEnum.All, AggregateFuncEnum.Sum))
+            .Add(New Aggregate("ReportTotalResAccessTimberProductive", "Fields!ResvAccsTimbProd.Value", group.DataBinding, RunningEnum.All, AggregateFuncEnum.Sum))
+            .Add(New Aggregate("ReportTotalResAccessTimberUnProductive", "Fields!ResvAccsTimbUnpr.Value", group.DataBinding, RunningEnum.All, AggregateFuncEnum.Sum))
+            .Add(New Aggregate("ReportTotalResAccessWoodland", "Fields!ResvAccsWood.Value", group.DataBinding, RunningEnum.All, AggregateFuncEnum.Sum))
+            .Add(New Aggregate("ReportTotalResAccessWoodlandProductive", "Fields!ResvAccsWoodProd.Value", group.DataBinding, RunningEnum.All, AggregateFuncEnum.Sum))
+            .Add(New Aggregate("ReportTotalResAccessWoodlandUnProductive", "Fields!ResvAccsWoodUnpr.Value", group.DataBinding, RunningEnum.All, AggregateFuncEnum.Sum))
+            .Add(New Aggregate("ReportTotalResInAccess", "Fields!ResvInac.Value", group.DataBinding, RunningEnum.All, AggregateFuncEnum.Sum))
+            .Add(New Aggregate("ReportTotalResInAccessTimber", "Fields!ResvInacTimb.Value", group.DataBinding, RunningEnum.All, AggregateFuncEnum.Sum))
+            .Add(New Aggregate("ReportTotalResInAccessTimberProductive", "Fields!ResvInacTimbProd.Value", group.DataBinding, RunningEnum.All, AggregateFuncEnum.Sum))
+            .Add(New Aggregate("ReportTotalResInAccessTimberUnProductive", "Fields!ResvInacTimbUnpr.Value", group.DataBinding, RunningEnum.All, AggregateFuncEnum.Sum))
+            .Add(New Aggregate("ReportTotalResInAccessWoodland", "Fields!ResvInacWood.Value", group.DataBinding, RunningEnum.All, AggregateFuncEnum.Sum))
+            .Add(New Aggregate("ReportTotalResInAccessWoodlandProductive", "Fields!ResvInacWoodProd.Value", group.DataBinding, RunningEnum.All, AggregateFuncEnum.Sum))
+            .Add(New Aggregate("ReportTotalResInAccessWoodlandUnProductive", "Fields!ResvInacWoodUnpr.Value", group.DataBinding, RunningEnum.All, AggregateFuncEnum.Sum))
         End With
     End Sub
 

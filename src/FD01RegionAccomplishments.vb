@@ -445,8 +445,9 @@ Public Class FD01RegionAccomplishments
     End Sub
 
     ''' <summary>
-    ''' Same fields as the reservation aggregates but with RunningEnum.None. Names must match the
-    ''' Aggregates! references in BuildReportContentReportTotalGroup.
+    ''' Same fields as the reservation aggregates but with RunningEnum.All, which runs on past each
+    ''' reservation. Names must match the Aggregates! references in
+    ''' BuildReportContentReportTotalGroup.
     ''' </summary>
     Private Sub BuildReportContentReportTotalAggregates(ByVal group As TableVectorGroup)
         Dim aggregates As AggregateCollection = Me.DataSchema.Aggregates
@@ -454,55 +455,55 @@ Public Class FD01RegionAccomplishments
                            Aggregate("ReportTotalFundsAllocated",
                                      "Fields!FundingAllocationX.Value",
                                      group.DataBinding,
-                                     RunningEnum.None,
+                                     RunningEnum.All,
                                      AggregateFuncEnum.Sum))
         aggregates.Add(New C1.C1Preview.DataBinding.
                            Aggregate("ReportTotalPlantingAcres",
                                      "Fields!PlantingAcresX.Value",
                                      group.DataBinding,
-                                     RunningEnum.None,
+                                     RunningEnum.All,
                                      AggregateFuncEnum.Sum))
         aggregates.Add(New C1.C1Preview.DataBinding.
                            Aggregate("ReportTotalPlantingCosts",
                                      "Fields!PlantingCostsX.Value",
                                      group.DataBinding,
-                                     RunningEnum.None,
+                                     RunningEnum.All,
                                      AggregateFuncEnum.Sum))
         aggregates.Add(New C1.C1Preview.DataBinding.
                            Aggregate("ReportTotalPrecommercialThinAcres",
                                      "Fields!PrecommercialThinAcresX.Value",
                                      group.DataBinding,
-                                     RunningEnum.None,
+                                     RunningEnum.All,
                                      AggregateFuncEnum.Sum))
         aggregates.Add(New C1.C1Preview.DataBinding.
                            Aggregate("ReportTotalPrecommercialThinCosts",
                                      "Fields!PrecommercialThinCostsX.Value",
                                      group.DataBinding,
-                                     RunningEnum.None,
+                                     RunningEnum.All,
                                      AggregateFuncEnum.Sum))
         aggregates.Add(New C1.C1Preview.DataBinding.
                            Aggregate("ReportTotalOtherProjectAcres",
                                      "Fields!OtherProjectAcresX.Value",
                                      group.DataBinding,
-                                     RunningEnum.None,
+                                     RunningEnum.All,
                                      AggregateFuncEnum.Sum))
         aggregates.Add(New C1.C1Preview.DataBinding.
                            Aggregate("ReportTotalOtherProjectCosts",
                                      "Fields!OtherProjectCostsX.Value",
                                      group.DataBinding,
-                                     RunningEnum.None,
+                                     RunningEnum.All,
                                      AggregateFuncEnum.Sum))
         aggregates.Add(New C1.C1Preview.DataBinding.
                            Aggregate("ReportTotalAdminCosts",
                                      "Fields!AdminCostsX.Value",
                                      group.DataBinding,
-                                     RunningEnum.None,
+                                     RunningEnum.All,
                                      AggregateFuncEnum.Sum))
         aggregates.Add(New C1.C1Preview.DataBinding.
                            Aggregate("ReportTotalCarryoverFunds",
                                      "Fields!CarryoverFundsX.Value",
                                      group.DataBinding,
-                                     RunningEnum.None,
+                                     RunningEnum.All,
                                      AggregateFuncEnum.Sum))
     End Sub
 

@@ -337,9 +337,9 @@ Public Class FMIP04ProjectDistributions
         'Aggregates @ Report scope. Just need it one place so it is available in all layouts.
         With Me.DataSchema.Aggregates
             'Report total Sum Aggregates
-            .Add(New Aggregate("ReportTotalNeedAvail", "Fields!NeedAvail.Value", group.DataBinding, RunningEnum.None, AggregateFuncEnum.Sum))
-            .Add(New Aggregate("ReportTotalNeedUnavail", "Fields!NeedUnavail.Value", group.DataBinding, RunningEnum.None, AggregateFuncEnum.Sum))
-            .Add(New Aggregate("ReportTotalActualDistribution", "Fields!ActualDistribution.Value", group.DataBinding, RunningEnum.None, AggregateFuncEnum.Sum))
+            .Add(New Aggregate("ReportTotalNeedAvail", "Fields!NeedAvail.Value", group.DataBinding, RunningEnum.All, AggregateFuncEnum.Sum))
+            .Add(New Aggregate("ReportTotalNeedUnavail", "Fields!NeedUnavail.Value", group.DataBinding, RunningEnum.All, AggregateFuncEnum.Sum))
+            .Add(New Aggregate("ReportTotalActualDistribution", "Fields!ActualDistribution.Value", group.DataBinding, RunningEnum.All, AggregateFuncEnum.Sum))
         End With
     End Sub
 

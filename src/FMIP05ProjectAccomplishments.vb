@@ -532,7 +532,7 @@ Public Class FMIP05ProjectAccomplishments
 
     ''' <summary>
     ''' These are bound to the same reservation group as the reservation totals; they differ
-    ''' only in using RunningEnum.None instead of Group. The names must match the Aggregates!
+    ''' only in using RunningEnum.All, which runs on past each reservation, instead of Group. The names must match the Aggregates!
     ''' references in the report total row.
     ''' </summary>
     Private Sub BuildReportContentReportTotalAggregates(group As C1.C1Preview.TableVectorGroup)
@@ -540,13 +540,13 @@ Public Class FMIP05ProjectAccomplishments
             .Add(New C1.C1Preview.DataBinding.Aggregate("ReportTotalFMIPDollars",
                                                         "Fields!FMIPDollars.Value",
                                                         group.DataBinding,
-                                                        C1.C1Preview.DataBinding.RunningEnum.None,
+                                                        C1.C1Preview.DataBinding.RunningEnum.All,
                                                         C1.C1Preview.DataBinding.AggregateFuncEnum.Sum))
 
             .Add(New C1.C1Preview.DataBinding.Aggregate("ReportTotalLocalDollars",
                                                         "Fields!LocalDollars.Value",
                                                         group.DataBinding,
-                                                        C1.C1Preview.DataBinding.RunningEnum.None,
+                                                        C1.C1Preview.DataBinding.RunningEnum.All,
                                                         C1.C1Preview.DataBinding.AggregateFuncEnum.Sum))
         End With
     End Sub

@@ -477,27 +477,27 @@ Public Class FMIP08ForestryStatusReportToCongressSummary
         ' ReportTotalTotalAvailableMBM, and both sides use that spelling.
         With DataSchema.Aggregates
             ' Plan Years
-            .Add(New DataBinding.Aggregate("ReportTotalPlanPeriodStart", "Fields!PlanPeriodStart.Value", group.DataBinding, DataBinding.RunningEnum.None, DataBinding.AggregateFuncEnum.Max))
+            .Add(New DataBinding.Aggregate("ReportTotalPlanPeriodStart", "Fields!PlanPeriodStart.Value", group.DataBinding, DataBinding.RunningEnum.All, DataBinding.AggregateFuncEnum.Max))
 
             ' Reforestation
-            .Add(New DataBinding.Aggregate("ReportTotalAccomplishedReforestAcres", "Fields!AccomplishedReforestAcres.Value", group.DataBinding))
-            .Add(New DataBinding.Aggregate("ReportTotalEndingReforestAcres", "Fields!EndingReforestAcres.Value", group.DataBinding))
+            .Add(New DataBinding.Aggregate("ReportTotalAccomplishedReforestAcres", "Fields!AccomplishedReforestAcres.Value", group.DataBinding, DataBinding.RunningEnum.All))
+            .Add(New DataBinding.Aggregate("ReportTotalEndingReforestAcres", "Fields!EndingReforestAcres.Value", group.DataBinding, DataBinding.RunningEnum.All))
 
             ' Stand Improvement
-            .Add(New DataBinding.Aggregate("ReportTotalAccomplishedCFSIAcres", "Fields!AccomplishedCFSIAcres.Value", group.DataBinding))
-            .Add(New DataBinding.Aggregate("ReportTotalEndingCFSIAcres", "Fields!EndingCFSIAcres.Value", group.DataBinding))
+            .Add(New DataBinding.Aggregate("ReportTotalAccomplishedCFSIAcres", "Fields!AccomplishedCFSIAcres.Value", group.DataBinding, DataBinding.RunningEnum.All))
+            .Add(New DataBinding.Aggregate("ReportTotalEndingCFSIAcres", "Fields!EndingCFSIAcres.Value", group.DataBinding, DataBinding.RunningEnum.All))
 
             ' Available Volume
-            .Add(New DataBinding.Aggregate("ReportTotalTotalAvailableMBM", "Fields!TotalAvailableMBM.Value", group.DataBinding))
-            .Add(New DataBinding.Aggregate("ReportTotalAvailableCDS", "Fields!TotalAvailableCDS.Value", group.DataBinding))
+            .Add(New DataBinding.Aggregate("ReportTotalTotalAvailableMBM", "Fields!TotalAvailableMBM.Value", group.DataBinding, DataBinding.RunningEnum.All))
+            .Add(New DataBinding.Aggregate("ReportTotalAvailableCDS", "Fields!TotalAvailableCDS.Value", group.DataBinding, DataBinding.RunningEnum.All))
 
             ' Timber Volume
-            .Add(New DataBinding.Aggregate("ReportTotalNetTimberVolumeOffered_MBM", "Fields!NetTimberVolumeOffered_MBM.Value", group.DataBinding))
-            .Add(New DataBinding.Aggregate("ReportTotalNetTimberVolumeSold_MBM", "Fields!NetTimberVolumeSold_MBM.Value", group.DataBinding))
+            .Add(New DataBinding.Aggregate("ReportTotalNetTimberVolumeOffered_MBM", "Fields!NetTimberVolumeOffered_MBM.Value", group.DataBinding, DataBinding.RunningEnum.All))
+            .Add(New DataBinding.Aggregate("ReportTotalNetTimberVolumeSold_MBM", "Fields!NetTimberVolumeSold_MBM.Value", group.DataBinding, DataBinding.RunningEnum.All))
 
             ' Timber Harvested
-            .Add(New DataBinding.Aggregate("ReportTotalGrossTimberVolumeHarvested_MBM", "Fields!GrossTimberVolumeHarvested_MBM.Value", group.DataBinding))
-            .Add(New DataBinding.Aggregate("ReportTotalTimberValueHarvested", "Fields!TimberValueHarvested.Value", group.DataBinding))
+            .Add(New DataBinding.Aggregate("ReportTotalGrossTimberVolumeHarvested_MBM", "Fields!GrossTimberVolumeHarvested_MBM.Value", group.DataBinding, DataBinding.RunningEnum.All))
+            .Add(New DataBinding.Aggregate("ReportTotalTimberValueHarvested", "Fields!TimberValueHarvested.Value", group.DataBinding, DataBinding.RunningEnum.All))
 
         End With
 

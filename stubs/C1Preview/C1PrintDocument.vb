@@ -236,7 +236,7 @@ Namespace C1.C1Preview
                            New Frame With {.Parent = parent, .Group = group, .DataSet = data, .Records = instances(k)})
                 If parent Is Nothing Then Progress(0.5 + 0.5 * (k + 1) / instances.Count)
             Next
-            binding.Current = Nothing
+            If keys.Count = 0 Then binding.Current = Nothing
             binding.RunEnd = range.Count - 1
         End Sub
 

@@ -13,8 +13,10 @@ Namespace C1.C1Preview.DataBinding
         SqlDataProvider
     End Enum
 
-    ''' <summary>Which records an aggregate covers: Group/Grouping the current group value's records; None/Total
-    ''' every record of the binding; All/Running the records from the first up to the current group (a running value).</summary>
+    ''' <summary>Which records an aggregate covers: Group/Grouping the current group value's records, and None too on a
+    ''' grouped binding (there, the last group's once the group has been laid out); None on an ungrouped binding and
+    ''' Total every record of the binding; All/Running the records from the first up to the current group (a running
+    ''' value).</summary>
     Public Enum RunningEnum
         [None]
         [Group]
@@ -158,7 +160,8 @@ Namespace C1.C1Preview.DataBinding
         Public ReadOnly Property Grouping As New GroupingInfo
 
         ' Set while Generate expands the group: the records it repeats over, those of the current
-        ' group value, and the index in Range of the last record reached so far.
+        ' group value (on a grouped binding, the last one's once laid out), and the index in Range of the last
+        ' record reached so far.
         Friend Range As List(Of DataRecord)
         Friend Current As List(Of DataRecord)
         Friend RunEnd As Integer = -1
@@ -185,6 +188,8 @@ Namespace C1.C1Preview.DataBinding
             Select Case Running
                 Case RunningEnum.Group, RunningEnum.Grouping
                     Return If(Binding.Current, all)
+                Case RunningEnum.None
+                    Return If(Binding.Grouping.Expressions.Count > 0, If(Binding.Current, all), all)
                 Case RunningEnum.All, RunningEnum.Running
                     Return all.Take(Binding.RunEnd + 1)
                 Case Else

@@ -177,11 +177,11 @@ Public Class ForestManagementTests
     <InlineData("Project Volume Status", "Cedar River Reservation \| +54,000 \| +42,000 \| +1,250\.50 \| +30\.20 \|")>
     <InlineData("Project Plan Status", "\| Elk Valley +\| +2008-2018 +\| +20,150 \| +T +\|")>
     <InlineData("Project Requests Status", " Northwest Region\n[\s\S]*\| Cedar River Agency +\|\n[\s\S]*\| Cedar River +\| 2016 \| +T \| +\$5,000 \| +\$2,000 \|")>
-    <InlineData("Project Distributions Listing", "Woodland management plan +\| +\$8,000 \| +\$0 \| +\$6,000 \| Draft stage")>
-    <InlineData("Project Accomplishments Listing", "Inventory plots remeasured +\| +2014 \| +2015 \| +\$9,500 \| +\$1,200 \| Completed")>
+    <InlineData("Project Distributions Listing", "Woodland management plan +\| +\$8,000 \| +\$0 \| +\$6,000 \| Draft stage[\s\S]*REPORT TOTALS +\| +\$25,000 \| +\$6,000 \| +\$21,000 \|")>
+    <InlineData("Project Accomplishments Listing", "Inventory plots remeasured +\| +2014 \| +2015 \| +\$9,500 \| +\$1,200 \| Completed[\s\S]*REPORT TOTALS +\| +\| +\| +\$13,500 \| +\$1,700 \|")>
     <InlineData("National Distributions Listing", "\| Southwest TOTALS +\| +\$30,000 \|")>
     <InlineData("Forestry Status Report to Congress Detail", "\| Red Rock Reservation +\| +2011 \|")>
-    <InlineData("Forestry Status Report to Congress Summary", "\| Northwest +\| +2012 \| +210 \| +1,470 \|")>
+    <InlineData("Forestry Status Report to Congress Summary", "\| Northwest +\| +2012 \| +210 \| +1,470 \|[\s\S]*NATIONAL TOTALS +\|\n\| +\| +2012 \| +210 \| +1,470 \| +80 \| +1,085 \| +55,000 \|")>
     Public Sub ReportOpensThePreviewWithTheSampleRows(report As String, row As String)
         Using tab As New FmipTab()
             Assert.Matches(row, tab.Report(report))
