@@ -39,15 +39,16 @@ Public Class InFoDatIdentity
         AuthenticationType = "Custom"
         Dim DS As New IdentityDal
         If DS.VerifyUser(criteria.Username, criteria.Password) Then
+            IsAuthenticated = True
             'load user record
             LoadUserData(criteria.Username, DS)
-            IsAuthenticated = True
         End If
     End Sub
 
 
     ''' <summary>
-    ''' Loads by username alone with no password check, and never sets IsAuthenticated.
+    ''' Loads by username alone with no password check, and never sets IsAuthenticated, so no roles
+    ''' are loaded.
     ''' </summary>
     Private Sub DataPortal_Fetch(username As String)
         AuthenticationType = "Custom"
@@ -61,7 +62,8 @@ Public Class InFoDatIdentity
         If User IsNot Nothing Then
             Name = User.Username
             FullName = User.FullName
-            Roles = New MobileList(Of String)(dal.GetRoles(Name))
+            ' Roles come only with a checked password.
+            If IsAuthenticated Then Roles = New MobileList(Of String)(dal.GetRoles(Name))
         End If
     End Sub
 End Class

@@ -19,7 +19,7 @@ Public Class InFoDatPrincipal
 
     'Originally Created for the Winform to Webform connection so a user did not have to continually login
     Public Shared Sub Load(username As String)
-        ' No password is checked, and the identity is not marked authenticated.
+        ' No password is checked, and the identity is not marked authenticated nor given roles.
         Csla.ApplicationContext.User = New InFoDatPrincipal(InFoDatIdentity.GetInFoDatIdentity(username))
     End Sub
 

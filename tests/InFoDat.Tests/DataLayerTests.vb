@@ -41,6 +41,9 @@ Public Class DataLayerTests
         Assert.True(Csla.ApplicationContext.User.Identity.IsAuthenticated)
         Assert.True(Csla.ApplicationContext.User.IsInRole("User"))
         Assert.False(Csla.ApplicationContext.User.IsInRole("SuperAdministrator"))
+        ' A principal loaded by name alone holds no roles.
+        InFoDatPrincipal.Load("admin")
+        Assert.False(Csla.ApplicationContext.User.IsInRole("SuperAdministrator"))
         InFoDatPrincipal.Logout()
         Assert.False(Csla.ApplicationContext.User.Identity.IsAuthenticated)
     End Sub
