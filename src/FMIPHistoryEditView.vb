@@ -337,7 +337,8 @@ Public Class FMIPHistoryEditView
     ''' </summary>
     Private Sub OnComboBoxSelectedValueChanged(ByVal sender As Object, ByVal e As EventArgs) Handles ManagementComboBox.SelectedValueChanged, CategoryComboBox.SelectedValueChanged
         Logger.Debug("X---X OnComboBoxSelectedValueChanged - Start")
-        If Not flgFormIsLoading Then
+        ' Not while a forest change rebuilds the class list: that handler collects once it is done.
+        If Not flgFormIsLoading AndAlso Not blnForestIsChanging Then
             CollectHistoryData(ViewHistoryItem)
             OKEntryButton.Enabled = ViewHistoryItem.IsDirty
         End If
@@ -446,7 +447,7 @@ Public Class FMIPHistoryEditView
         With distributionitem
             .ForestName = ForestComboBox.Text
             .ReservationCode = ForestComboBox.SelectedValue.ToString
-            .ForestClass = ManagementComboBox.SelectedValue.ToString
+            .ForestClass = Convert.ToString(ManagementComboBox.SelectedValue)
             .FMIPSegment = GetFMIPStatusTypeForString(CType(CategoryComboBox.SelectedValue, String))
             ' NumberInBox reads an empty or partly typed box as 0; CType throws
             ' OverflowException outside -32768 to 32767 for Int16 fields. Each keystroke runs
@@ -508,7 +509,7 @@ Public Class FMIPHistoryEditView
         With accomplishmentitem
             .ForestName = ForestComboBox.Text
             .ReservationCode = ForestComboBox.SelectedValue.ToString
-            .ForestClass = ManagementComboBox.SelectedValue.ToString
+            .ForestClass = Convert.ToString(ManagementComboBox.SelectedValue)
             .FMIPSegment = GetFMIPStatusTypeForString(CType(CategoryComboBox.SelectedValue, String))
             .StartYear = CType(NumberInBox(Value1TextBox.Text), Int16)
             .CompletionYear = CType(NumberInBox(Value2TextBox.Text), Int16)

@@ -818,80 +818,81 @@ Public Class FMIPStatusEditView
             .Parameters.AddWithValue("ForestClass", Me.ForestTypeCode)
 
             If Not String.IsNullOrEmpty(CommercialVolumeTextBox.Text) Then
-                ' The box holds the N2 text written by FormatAcreNumber, such as "1,234.50". CDbl
-                ' reads it back using the current culture, group separators included.
-                .Parameters.AddWithValue("CommVolume", CDbl(CommercialVolumeTextBox.Text))
+                ' The box holds the N2 text written by FormatAcreNumber, such as "1,234.50".
+                ' NumberInBox reads it back using the current culture, group separators included, and
+                ' text that is not a number as 0.
+                .Parameters.AddWithValue("CommVolume", NumberInBox(CommercialVolumeTextBox.Text))
             Else
                 ' An empty box is stored as 0, not NULL. For example, clearing the Remote Sensing
                 ' year and saving writes 0, and the next load shows "0" instead of an empty box.
                 .Parameters.AddWithValue("CommVolume", 0)
             End If
             If Not String.IsNullOrEmpty(IndicatedAllowableCutTextBox.Text) Then
-                .Parameters.AddWithValue("IndAllowCut", CDbl(IndicatedAllowableCutTextBox.Text))
+                .Parameters.AddWithValue("IndAllowCut", NumberInBox(IndicatedAllowableCutTextBox.Text))
             Else
                 .Parameters.AddWithValue("IndAllowCut", 0)
             End If
             If Not String.IsNullOrEmpty(RegularAllowableCutTextBox.Text) Then
-                .Parameters.AddWithValue("RegAllowCut", CDbl(RegularAllowableCutTextBox.Text))
+                .Parameters.AddWithValue("RegAllowCut", NumberInBox(RegularAllowableCutTextBox.Text))
             Else
                 .Parameters.AddWithValue("RegAllowCut", 0)
             End If
             If Not String.IsNullOrEmpty(AnnualAllowableCutTextBox.Text) Then
-                .Parameters.AddWithValue("AnnAllowCut", CDbl(AnnualAllowableCutTextBox.Text))
+                .Parameters.AddWithValue("AnnAllowCut", NumberInBox(AnnualAllowableCutTextBox.Text))
             Else
                 .Parameters.AddWithValue("AnnAllowCut", 0)
             End If
             If Not String.IsNullOrEmpty(PlanPeriodStartYearTextBox.Text) Then
-                ' CType to Short throws for non-numeric text and for values outside -32768 to
-                ' 32767. Such input stops the save at this point, before ExecuteNonQuery and
-                ' before any need is saved.
-                .Parameters.AddWithValue("PlanPeriodStart", CType(PlanPeriodStartYearTextBox.Text, Short))
+                ' Text that is not a number is stored as 0. CType to Short throws for values
+                ' outside -32768 to 32767, which stops the save at this point, before
+                ' ExecuteNonQuery and before any need is saved.
+                .Parameters.AddWithValue("PlanPeriodStart", CType(NumberInBox(PlanPeriodStartYearTextBox.Text), Short))
             Else
                 .Parameters.AddWithValue("PlanPeriodStart", 0)
             End If
             If Not String.IsNullOrEmpty(PlanPeriodEndYearTextBox.Text) Then
-                .Parameters.AddWithValue("PlanPeriodEnd", CType(PlanPeriodEndYearTextBox.Text, Short))
+                .Parameters.AddWithValue("PlanPeriodEnd", CType(NumberInBox(PlanPeriodEndYearTextBox.Text), Short))
             Else
                 .Parameters.AddWithValue("PlanPeriodEnd", 0)
             End If
             If Not String.IsNullOrEmpty(RemoteSensingTextBox.Text) Then
-                .Parameters.AddWithValue("RemSenCurrYear", CType(RemoteSensingTextBox.Text, Short))
+                .Parameters.AddWithValue("RemSenCurrYear", CType(NumberInBox(RemoteSensingTextBox.Text), Short))
             Else
                 .Parameters.AddWithValue("RemSenCurrYear", 0)
             End If
             If Not String.IsNullOrEmpty(MappingDigitizingTextBox.Text) Then
-                .Parameters.AddWithValue("ForMapCurrYear", CType(MappingDigitizingTextBox.Text, Short))
+                .Parameters.AddWithValue("ForMapCurrYear", CType(NumberInBox(MappingDigitizingTextBox.Text), Short))
             Else
                 .Parameters.AddWithValue("ForMapCurrYear", 0)
             End If
             If Not String.IsNullOrEmpty(FieldInventoryTextBox.Text) Then
-                .Parameters.AddWithValue("FldInvCurrYear", CType(FieldInventoryTextBox.Text, Short))
+                .Parameters.AddWithValue("FldInvCurrYear", CType(NumberInBox(FieldInventoryTextBox.Text), Short))
             Else
                 .Parameters.AddWithValue("FldInvCurrYear", 0)
             End If
 
             If Not String.IsNullOrEmpty(InventoryAnalysisTextBox.Text) Then
-                .Parameters.AddWithValue("InvAnlCurrYear", CType(InventoryAnalysisTextBox.Text, Short))
+                .Parameters.AddWithValue("InvAnlCurrYear", CType(NumberInBox(InventoryAnalysisTextBox.Text), Short))
             Else
                 .Parameters.AddWithValue("InvAnlCurrYear", 0)
             End If
             If Not String.IsNullOrEmpty(ForestHistoryTextBox.Text) Then
-                .Parameters.AddWithValue("ForHisCurrYear", CType(ForestHistoryTextBox.Text, Short))
+                .Parameters.AddWithValue("ForHisCurrYear", CType(NumberInBox(ForestHistoryTextBox.Text), Short))
             Else
                 .Parameters.AddWithValue("ForHisCurrYear", 0)
             End If
             If Not String.IsNullOrEmpty(IRMPPlanningTextBox.Text) Then
-                .Parameters.AddWithValue("IntResCurrYear", CType(IRMPPlanningTextBox.Text, Short))
+                .Parameters.AddWithValue("IntResCurrYear", CType(NumberInBox(IRMPPlanningTextBox.Text), Short))
             Else
                 .Parameters.AddWithValue("IntResCurrYear", 0)
             End If
             If Not String.IsNullOrEmpty(ForestManagementPlanTextBox.Text) Then
-                .Parameters.AddWithValue("MgtPlnCurrYear", CType(ForestManagementPlanTextBox.Text, Short))
+                .Parameters.AddWithValue("MgtPlnCurrYear", CType(NumberInBox(ForestManagementPlanTextBox.Text), Short))
             Else
                 .Parameters.AddWithValue("MgtPlnCurrYear", 0)
             End If
             If Not String.IsNullOrEmpty(EnvironmentalAssessmentTextBox.Text) Then
-                .Parameters.AddWithValue("EnvAsmCurrYear", CType(EnvironmentalAssessmentTextBox.Text, Short))
+                .Parameters.AddWithValue("EnvAsmCurrYear", CType(NumberInBox(EnvironmentalAssessmentTextBox.Text), Short))
             Else
                 .Parameters.AddWithValue("EnvAsmCurrYear", 0)
             End If

@@ -20,6 +20,7 @@ Public Class ForestManagementTests
         Using tab As New FmipTab()
             Dim view As Control = tab.OpenStatus("Cedar River", "Timberland")
             Find(Of TextBox)(view, "PlanPeriodEndYearTextBox").Text = "2025"
+            Find(Of TextBox)(view, "ForestHistoryTextBox").Text = "n/a"
             Dim list As ListView = Find(Of ListView)(view, "AllSegmentNeedsListView")
             tab.Answers.Enqueue(Sub(d) CType(d, SelectNeedSegment).CategoryListBox.SelectedIndex = 4)
             tab.Answers.Enqueue(Fill("OK"))
@@ -34,7 +35,7 @@ Public Class ForestManagementTests
             Assert.Empty(tab.Form.FMIPEntryPanel.Controls)
             tab.Choose(tab.Form.FMIPComponentSelector, "Woodland")
             view = tab.OpenStatus("Cedar River", "Timberland")
-            Assert.Equal("2025", Find(Of TextBox)(view, "PlanPeriodEndYearTextBox").Text)
+            Assert.Equal({"2025", "0"}, {Find(Of TextBox)(view, "PlanPeriodEndYearTextBox").Text, Find(Of TextBox)(view, "ForestHistoryTextBox").Text})
             Assert.Equal({"Remote Sensing 2016 5100 2000", "Remote Sensing 2017 5500 2500", "Field Inventory 2016 12000 4000", "Forest History 2018 700 300"}, Needs(view))
         End Using
     End Sub
@@ -70,6 +71,23 @@ Public Class ForestManagementTests
             tab.Answers.Enqueue(Fill("Yes"))
             tab.Open(New FMIPHistoryRemoveCommand(tab.State), "Cedar River")
             Assert.Equal({"Cedar River", "Elk Valley", "Stone Creek"}, tab.Rows(1, 1))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ForestWithoutClassesIsAddedWithTheClassBoxOff()
+        Using tab As New FmipTab()
+            Using connection As New Mono.Data.Sqlite.SqliteConnection("Data Source=" & tab.Store)
+                connection.Open()
+                Call New Mono.Data.Sqlite.SqliteCommand("DELETE FROM FMIP_StatusDetails WHERE ReservationCode = 'EV02'", connection).ExecuteNonQuery()
+            End Using
+            tab.Press(New SelectFMIPModeCommand(tab.State, FMIPModeType.Accomplishments))
+            Dim add As Control = tab.Open(New FMIPHistoryAddCommand(tab.State))
+            Find(Of ComboBox)(add, "ForestComboBox").SelectedValue = "EV02"
+            Assert.False(Find(Of ComboBox)(add, "ManagementComboBox").Enabled)
+            Find(Of TextBox)(add, "ProjectNameTextBox").Text = "Plots"
+            tab.OK(add)
+            Assert.Contains("Stone Creek", tab.Rows(1, 1))
         End Using
     End Sub
 
