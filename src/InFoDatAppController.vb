@@ -579,6 +579,7 @@ Friend Module InFoDatAppController
                 Using reader As OleDbDataReader = cmd.ExecuteReader()
 
                     Do While reader.Read
+                        arrayListForests.Add(ReservationListItem.GetReservationListItem(New Csla.Data.SafeDataReader(reader)))
                     Loop
                 End Using
             End Using
@@ -658,6 +659,7 @@ Friend Module InFoDatAppController
                 Using reader As OleDbDataReader = cmd.ExecuteReader()
 
                     Do While reader.Read
+                        arrayListForestItems.Add(ReservationListItem.GetReservationListItem(New Csla.Data.SafeDataReader(reader)))
                     Loop
 
                 End Using
