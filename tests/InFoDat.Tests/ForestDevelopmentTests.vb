@@ -19,13 +19,15 @@ Public Class ForestDevelopmentTests
         End Using
     End Sub
 
-    <Fact>
-    Public Sub EditSavesTheNewValueAndKeepsTheFundingSource()
-        Using list As New FDTSViews(MakeDataFiles(), FDTSModeType.Requests)
-            list.Edit("Blue Lake")
+    <Theory>
+    <InlineData(FDTSModeType.Requests, "Blue Lake")>
+    <InlineData(FDTSModeType.Accomplishments, "Elk Valley")>
+    Public Sub EditSavesTheNewValueAndKeepsTheFundingSource(mode As FDTSModeType, forest As String)
+        Using list As New FDTSViews(MakeDataFiles(), mode)
+            list.Edit(forest)
             list.Box("Value1TextBox").Text = "9500"
             list.OK()
-            Assert.Equal({"TPA", "$9,500"}, list.Row("Blue Lake").Skip(2).Take(2))
+            Assert.Equal({"TPA", "$9,500"}, list.Row(forest).Skip(2).Take(2))
         End Using
     End Sub
 
